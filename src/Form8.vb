@@ -1,0 +1,160 @@
+''' <summary>
+''' Edits one saved note: loads its text and shape settings, then writes the text back and reopens
+''' the note's shape form.
+''' </summary>
+Public Class Form8
+    Private a As String
+    Private b As String
+    Private c As String
+    Private d As String
+    Private dai As String
+    Private newmemo As Boolean
+    Private mousePoint As System.Drawing.Point
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.MouseDown, AddressOf Form8_MouseDown
+    End Sub
+
+    Private Sub Form8_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        count = 0
+    End Sub
+    Private Sub Form8_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+
+        ' The bitwise test keeps dragging while other buttons are also held. If the window was
+        ' grabbed at (10,5) and the cursor is now at (14,5), Left grows by 4.
+        If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
+
+            Me.Left += e.X - mousePoint.X
+            Me.Top += e.Y - mousePoint.Y
+
+        End If
+
+    End Sub
+    Private Sub Form8_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The pixel at (0,0) sets the transparent colour, so the image's corner must be the
+        ' background colour. BackColor uses the same key so uncovered areas vanish too.
+        Dim LoadBmp As New Bitmap(Pictures & "\form1.bmp")
+        Dim ctColor As Color = LoadBmp.GetPixel(0, 0)
+        LoadBmp.MakeTransparent(ctColor)
+        Me.BackgroundImage = LoadBmp
+        Me.BackColor = ctColor
+        Me.TransparencyKey = ctColor
+
+        Form1.WindowState = FormWindowState.Minimized
+        Form1.ShowInTaskbar = False
+
+        Dim Form2 As New Form2
+        Dim Form3 As New Form3
+        Dim Form4 As New Form4
+        Dim Form5 As New Form5
+        Dim Form6 As New Form6
+        Dim Form7 As New Form7
+
+
+        dai = texts & "\" & all & ".txt"
+        '開く。
+        TextFile = New System.IO.StreamReader(dai, System.Text.Encoding.Default)
+        TextBox1.Text = TextFile.ReadToEnd
+        ' Label1 keeps the original text, used to detect edits and as the "before" part of the
+        ' log.
+        Label1.Text = TextBox1.Text
+        TextFile.Close()
+        ' The file exists again only once Button1_Click writes it.
+        IO.File.Delete(dai)
+        Dim regkey2 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\dalrabex\" & all, _
+            False)
+        If regkey2 Is Nothing Then
+
+
+        Else
+            ' A missing value reads as 0 through CInt.
+            TextBox2.Text = CStr(CInt(regkey2.GetValue("LocationX")))
+            TextBox3.Text = CStr(CInt(regkey2.GetValue("LocationY")))
+            TextBox4.Text = CStr(CInt(regkey2.GetValue("formname")))
+            TextBox5.Text = CStr(CInt(regkey2.GetValue("size")))
+            a = TextBox2.Text
+            b = TextBox3.Text
+            c = TextBox4.Text
+            d = TextBox5.Text
+            ' Form1's boxes get the same values; Button1_Click clears them after the shape form is
+            ' shown.
+            Form1.TextBox2.Text = CStr(CInt(regkey2.GetValue("LocationX")))
+            Form1.TextBox3.Text = CStr(CInt(regkey2.GetValue("LocationY")))
+            Form1.TextBox4.Text = CStr(CInt(regkey2.GetValue("formname")))
+            Form1.TextBox5.Text = CStr(CInt(regkey2.GetValue("size")))
+        End If
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        Dim Form2 As New Form2
+        Dim Form3 As New Form3
+        Dim Form4 As New Form4
+        Dim Form5 As New Form5
+        Dim Form6 As New Form6
+        Dim Form7 As New Form7
+
+
+        Form1.TextBox1.Text = TextBox1.Text
+        If TextBox1.Text = Label1.Text Then
+            newmemo = False
+
+        Else
+            newmemo = True
+        End If
+
+        ' Only 2 to 7 reopen a shape form; any other value shows none.
+        If c = 2 Then
+            Form2.Show()
+
+        ElseIf c = 3 Then
+            Form3.Show()
+
+        ElseIf c = 4 Then
+            Form4.Show()
+
+        ElseIf c = 5 Then
+            Form5.Show()
+
+        ElseIf c = 6 Then
+            Form6.Show()
+
+        ElseIf c = 7 Then
+            Form7.Show()
+
+        End If
+
+        'ファイルに保存。
+        dai = texts & "\" & all & ".txt"
+        Dim writer As New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(932))
+        writer.Write(TextBox1.Text)
+        writer.Close()
+        ' A log entry is written only when logging is checked and the text changed.
+        If Form1.ログをとるToolStripMenuItem.Checked = True And newmemo = True Then
+
+
+            ' This local hides the field a.
+            Dim a As String
+            Dim dt As DateTime
+            a = loglog & "\log.txt"
+            Dim writer1 As New System.IO.StreamWriter(a, True, System.Text.Encoding.GetEncoding(932))
+            dt = DateTime.Now
+            writer1.Write(vbCrLf & "変更日")
+            writer1.Write(dt.ToString & vbCrLf)
+            writer1.Write("（変更前）" & vbCrLf & Label1.Text)
+            writer1.Write(vbCrLf & "（変更後）" & vbCrLf & TextBox1.Text & vbCrLf)
+            writer1.Close()
+        Else
+
+
+        End If
+
+        Form1.TextBox1.Text = ""
+
+        Form1.TextBox2.Text = ""
+        Form1.TextBox3.Text = ""
+        Form1.TextBox4.Text = ""
+        Form1.TextBox5.Text = ""
+        Me.Close()
+    End Sub
+End Class
