@@ -161,6 +161,10 @@ Public Class Form1
 
     End Sub
 
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mousePoint = New Point(e.X, e.Y)
+    End Sub
+
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         NotifyIcon1.ContextMenuStrip = ContextMenuStrip1
         '初期色々設定---------

@@ -217,6 +217,10 @@ Public Class Form2
         End If
     End Sub
 
+    Private Sub Form2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mousePoint = New Point(e.X, e.Y)
+    End Sub
+
 
 
     Private Sub フォントの変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォントの変更ToolStripMenuItem.Click

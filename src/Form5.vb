@@ -192,6 +192,10 @@ Public Class Form5
         End If
     End Sub
 
+    Private Sub Form5_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mousePoint = New Point(e.X, e.Y)
+    End Sub
+
     Private Sub フォントの変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォントの変更ToolStripMenuItem.Click
         '存在するフォントだけを選べるようにする
         FontDialog1.FontMustExist = True

@@ -31,6 +31,10 @@ Public Class Form8
         End If
 
     End Sub
+
+    Private Sub Form8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mousePoint = New Point(e.X, e.Y)
+    End Sub
     Private Sub Form8_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The pixel at (0,0) sets the transparent colour, so the image's corner must be the
         ' background colour. BackColor uses the same key so uncovered areas vanish too.
