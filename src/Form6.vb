@@ -3,8 +3,8 @@ Public Class Form6
     Private reg As RegistryKey
     Private mousePoint As Point
 #Region "Api"
-    Private Declare Auto Function FindWindow Lib "USER32.DLL" Alias "FindWindow" (ByVal lpClassName As String, _
-                                                    ByVal lpWindowName As String) As IntPtr
+    Private Declare Auto Function FindWindow Lib "USER32.DLL" Alias "FindWindow" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpClassName As String, _
+                                                    <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpWindowName As String) As IntPtr
     Private Declare Auto Function SetParent Lib "USER32.DLL" Alias "SetParent" (ByVal hWndChild As IntPtr, _
                                                         ByVal hWndNewParent As IntPtr) As IntPtr
 #End Region

@@ -5,7 +5,7 @@ Imports System.IO
 Public Class Form7
 
     Private Declare Auto Function FindWindow Lib "USER32.DLL" _
-    (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpWindowName As String) As IntPtr
     Private Declare Auto Function SetParent Lib "USER32.DLL" _
     (ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As IntPtr
 

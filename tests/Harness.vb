@@ -1,9 +1,3 @@
-Imports System.Collections.Concurrent
-Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Threading
-Imports Microsoft.Win32
-
 ''' <summary>
 ''' Runs the tests' window work on one thread, as the program runs on one, each test from the state
 ''' of a first start: no window open, no notes or log under the scratch HOME, and only Path (the
@@ -15,20 +9,20 @@ Module Harness
 
     Sub New()
         Registry.CurrentUser.CreateSubKey(regPlace).SetValue("Path", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
-        Dim ui As New Thread(Sub()
+        Dim ui As New Threading.Thread(Sub()
                                  For Each job In work.GetConsumingEnumerable()
                                      job()
                                  Next
                              End Sub)
         ui.IsBackground = True
-        ui.SetApartmentState(ApartmentState.STA)
+        ui.SetApartmentState(Threading.ApartmentState.STA)
         ui.Start()
     End Sub
 
     ''' <summary>Runs a test's body on the window thread from a fresh state, and rethrows what it throws.</summary>
     Public Sub Run(body As Action)
         Dim failure As ExceptionDispatchInfo = Nothing
-        Using done As New ManualResetEventSlim()
+        Using done As New Threading.ManualResetEventSlim()
             work.Add(Sub()
                          Try
                              Fresh()
@@ -68,9 +62,9 @@ Module Harness
 
     ''' <summary>The registry value as the program stores it, or Nothing.</summary>
     Public Function Value(name As String, Optional subKey As String = "") As Object
-        Using key = Registry.CurrentUser.OpenSubKey(regPlace & If(subKey = "", "", "\" & subKey))
-            Return If(key Is Nothing, Nothing, key.GetValue(name))
-        End Using
+        ' Not closed: Mono's registry closes every open handle of a key with any one of them.
+        Dim key = Registry.CurrentUser.OpenSubKey(regPlace & If(subKey = "", "", "\" & subKey))
+        Return If(key Is Nothing, Nothing, key.GetValue(name))
     End Function
 
     Public Sub SetValue(name As String, data As String)
@@ -82,7 +76,7 @@ Module Harness
         Dim until = DateTime.Now.AddMilliseconds(milliseconds)
         Do
             Application.DoEvents()
-            Thread.Sleep(10)
+            Threading.Thread.Sleep(10)
         Loop While DateTime.Now < until
     End Sub
 
