@@ -126,6 +126,7 @@ Partial Class Form1
         Me.ListBox2.ItemHeight = 12
         Me.ListBox2.Location = New System.Drawing.Point(7, 109)
         Me.ListBox2.Name = "ListBox2"
+        Me.ListBox2.Sorted = True
         Me.ListBox2.Size = New System.Drawing.Size(72, 40)
         Me.ListBox2.TabIndex = 16
         Me.ListBox2.Visible = False
@@ -147,6 +148,7 @@ Partial Class Form1
         Me.ListBox1.ItemHeight = 12
         Me.ListBox1.Location = New System.Drawing.Point(15, 154)
         Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Sorted = True
         Me.ListBox1.Size = New System.Drawing.Size(10, 16)
         Me.ListBox1.TabIndex = 13
         Me.ListBox1.Visible = False

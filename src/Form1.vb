@@ -19,6 +19,18 @@ Public Class Form1
         AddHandler Me.MouseDown, AddressOf Form1_MouseDown
     End Sub
 
+    Private loaded As Boolean
+
+    ''' <summary>
+    ''' Mono raises Load again each time the window handle is made anew, as a change of
+    ''' ShowInTaskbar does; Windows raises it once, and the start in Form1_Load must run once.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        If loaded Then Return
+        loaded = True
+        MyBase.OnLoad(e)
+    End Sub
+
     ''' <summary>
     ''' Adds the files directly in folder that match searchPattern, without subfolders. Entries
     ''' already in files are kept.
@@ -220,10 +232,8 @@ Public Class Form1
             sw2.Close()
         End If
         '正常終了でない場合shutdownway=1になる
-        shutdownWay = regkey.GetValue("shutdownway")
+        shutdownWay = regkey.GetValue("shutdownWay")
 
-        ' Registry value names are not case-sensitive, so "shutdownway" here and "shutdownWay"
-        ' from FormClosing name the same value in the same key.
         If shutdownWay = 1 Then
             'よーい5秒前なら
             fPath = System.Reflection.Assembly.GetExecutingAssembly.Location
@@ -306,10 +316,10 @@ Public Class Form1
                     End If
 
                     '既に存在しているファイルは削除
-                    sr = New System.IO.StreamReader(jPath, System.Text.Encoding.Default)
+                    sr = New System.IO.StreamReader(jPath, System.Text.Encoding.GetEncoding(932))
 
-                    ' TextBox1 holds the note text between the read and the rewrite. It is read
-                    ' with the system ANSI encoding and written back with code page 932.
+                    ' TextBox1 holds the note text between the read and the rewrite, both in code
+                    ' page 932.
                     TextBox1.Text = sr.ReadToEnd()
                     sr.Close()
                     ' The old file is deleted before the new one is written. When the old and new
@@ -344,7 +354,7 @@ Public Class Form1
                     TextBox2.Text = CInt(registryKey.GetValue("LocationX"))
                     TextBox3.Text = CInt(registryKey.GetValue("LocationY"))
 
-                    TextBox4.Text = CInt(registryKey.GetValue("formname"))
+                    TextBox4.Text = CInt(registryKey.GetValue("FormName"))
                     TextBox5.Text = CInt(registryKey.GetValue("size"))
 
                     Dim lox As String
@@ -405,7 +415,7 @@ Public Class Form1
                     'キーを設定
                     registryKey2.SetValue("LocationX", lox)
                     registryKey2.SetValue("LocationY", loy)
-                    registryKey2.SetValue("formname", form)
+                    registryKey2.SetValue("FormName", form)
                     registryKey2.SetValue("size", sizeControl)
 
                     TextBox1.Clear()
@@ -425,8 +435,8 @@ Public Class Form1
 
             End If
             'タスクトレイで消す
-            Me.WindowState = FormWindowState.Minimized
             Me.ShowInTaskbar = False
+            Me.WindowState = FormWindowState.Minimized
         Else
             'よーい52秒始まる
             fPath = System.Reflection.Assembly.GetExecutingAssembly.Location
@@ -497,7 +507,7 @@ Public Class Form1
                     End If
 
                     '既に存在しているファイルは削除
-                    sr = New System.IO.StreamReader(jPath, System.Text.Encoding.Default)
+                    sr = New System.IO.StreamReader(jPath, System.Text.Encoding.GetEncoding(932))
 
                     TextBox1.Text = sr.ReadToEnd()
                     sr.Close()
@@ -527,7 +537,7 @@ Public Class Form1
                     TextBox2.Text = CInt(registryKey.GetValue("LocationX"))
                     TextBox3.Text = CInt(registryKey.GetValue("LocationY"))
 
-                    TextBox4.Text = CInt(registryKey.GetValue("formname"))
+                    TextBox4.Text = CInt(registryKey.GetValue("FormName"))
                     TextBox5.Text = CInt(registryKey.GetValue("size"))
 
                     Dim lox As String
@@ -583,7 +593,7 @@ Public Class Form1
                     'キーを設定
                     registryKey2.SetValue("LocationX", lox)
                     registryKey2.SetValue("LocationY", loy)
-                    registryKey2.SetValue("formname", form)
+                    registryKey2.SetValue("FormName", form)
                     registryKey2.SetValue("size", sizeControl)
 
                     TextBox1.Clear()
@@ -614,7 +624,7 @@ Public Class Form1
         半ねこToolStripMenuItem.Checked = False
         ねこなしToolStripMenuItem.Checked = False
 
-        ' The numbers 2–7 match Form2–Form7 and the "formname" values read at restore.
+        ' The numbers 2–7 match Form2–Form7 and the "FormName" values read at restore.
         Label4.Text = CStr(2)
 
         ' Every cat picture ends at the same corner, (424, 253), which is TextBox1's bottom-right
@@ -717,8 +727,8 @@ Public Class Form1
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         ' Hiding means minimizing and leaving the taskbar. The tray icon and its menu bring the
         ' window back.
-        WindowState = FormWindowState.Minimized
         ShowInTaskbar = False
+        WindowState = FormWindowState.Minimized
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -752,8 +762,8 @@ Public Class Form1
     End Sub
 
     Private Sub 閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 閉じるToolStripMenuItem.Click
-        WindowState = FormWindowState.Minimized
         ShowInTaskbar = False
+        WindowState = FormWindowState.Minimized
     End Sub
 
     Private Sub すべて終了させるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles すべて終了させるToolStripMenuItem.Click

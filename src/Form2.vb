@@ -112,6 +112,8 @@ Public Class Form2
         Else
             ' The strings are converted to integers, so TextBox3 must also hold a number whenever
             ' TextBox2 is not empty.
+            ' Mono applies CenterScreen after Load, over the saved place.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(Form1.TextBox2.Text, Form1.TextBox3.Text)
         End If
 

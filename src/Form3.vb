@@ -89,6 +89,8 @@ Public Class Form3
         Else
             ' With no saved X the form keeps its CenterScreen start. Setting Location raises
             ' LocationChanged, which saves the position again under Label2's key.
+            ' Mono applies CenterScreen after Load, over the saved place.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(Form1.TextBox2.Text, Form1.TextBox3.Text)
         End If
 

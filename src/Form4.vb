@@ -103,6 +103,8 @@ Public Class Form4
         Else
             ' An empty X keeps the CenterScreen position. Setting Location also fires
             ' LocationChanged, which saves the coordinates.
+            ' Mono applies CenterScreen after Load, over the saved place.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(Form1.TextBox2.Text, Form1.TextBox3.Text)
         End If
 

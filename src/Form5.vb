@@ -97,6 +97,8 @@ Public Class Form5
         Else
             ' Setting Location raises LocationChanged, which writes LocationX/LocationY under this
             ' note's key. CInt throws if either box holds non-numeric text.
+            ' Mono applies CenterScreen after Load, over the saved place.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(CInt(Form1.TextBox2.Text), CInt(Form1.TextBox3.Text))
         End If
 

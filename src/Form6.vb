@@ -91,6 +91,8 @@ Public Class Form6
         Else
             ' When TextBox2 is empty the form keeps CenterScreen. Otherwise both TextBox2 and
             ' TextBox3 must hold whole numbers, or CInt throws.
+            ' Mono applies CenterScreen after Load, over the saved place.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(CInt(Form1.TextBox2.Text), CInt(Form1.TextBox3.Text))
         End If
         '右クリックメニュー

@@ -93,6 +93,8 @@ Public Class Form7
         Else
             ' The texts convert to Integer implicitly, so a non-numeric value throws. TextBox3 is
             ' not checked for empty. An empty TextBox2 keeps CenterScreen.
+            ' Mono applies CenterScreen after Load, over the saved place.
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = New Point(Form1.TextBox2.Text, Form1.TextBox3.Text)
         End If
 

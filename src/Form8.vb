@@ -45,8 +45,8 @@ Public Class Form8
         Me.BackColor = ctColor
         Me.TransparencyKey = ctColor
 
-        Form1.WindowState = FormWindowState.Minimized
         Form1.ShowInTaskbar = False
+        Form1.WindowState = FormWindowState.Minimized
 
         Dim Form2 As New Form2
         Dim Form3 As New Form3
@@ -58,7 +58,7 @@ Public Class Form8
 
         dai = texts & "\" & all & ".txt"
         '開く。
-        TextFile = New System.IO.StreamReader(dai, System.Text.Encoding.Default)
+        TextFile = New System.IO.StreamReader(dai, System.Text.Encoding.GetEncoding(932))
         TextBox1.Text = TextFile.ReadToEnd
         ' Label1 keeps the original text, used to detect edits and as the "before" part of the
         ' log.
@@ -75,7 +75,7 @@ Public Class Form8
             ' A missing value reads as 0 through CInt.
             TextBox2.Text = CStr(CInt(regkey2.GetValue("LocationX")))
             TextBox3.Text = CStr(CInt(regkey2.GetValue("LocationY")))
-            TextBox4.Text = CStr(CInt(regkey2.GetValue("formname")))
+            TextBox4.Text = CStr(CInt(regkey2.GetValue("FormName")))
             TextBox5.Text = CStr(CInt(regkey2.GetValue("size")))
             a = TextBox2.Text
             b = TextBox3.Text
@@ -85,7 +85,7 @@ Public Class Form8
             ' shown.
             Form1.TextBox2.Text = CStr(CInt(regkey2.GetValue("LocationX")))
             Form1.TextBox3.Text = CStr(CInt(regkey2.GetValue("LocationY")))
-            Form1.TextBox4.Text = CStr(CInt(regkey2.GetValue("formname")))
+            Form1.TextBox4.Text = CStr(CInt(regkey2.GetValue("FormName")))
             Form1.TextBox5.Text = CStr(CInt(regkey2.GetValue("size")))
         End If
     End Sub

@@ -5,7 +5,8 @@
 ''' </summary>
 Module Harness
     Private ReadOnly work As New BlockingCollection(Of Action)
-    Public ReadOnly Home As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+    ''' <summary>Code page 932, in which the program writes the notes and the log.</summary>
+    Public ReadOnly Sjis As Text.Encoding = Text.Encoding.GetEncoding(932)
 
     Sub New()
         Registry.CurrentUser.CreateSubKey(regPlace).SetValue("Path", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
@@ -41,6 +42,9 @@ Module Harness
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
+        ' Form1 leaves Mono's list of open forms once its handle is made anew.
+        Global.dalrabex.My.MyProject.Forms.Form1 = Nothing
+        Pump()
         Dim key = Registry.CurrentUser.CreateSubKey(regPlace)
         For Each name In key.GetSubKeyNames()
             key.DeleteSubKeyTree(name)

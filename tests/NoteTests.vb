@@ -1,5 +1,4 @@
 Public Class NoteTests
-    Private Shared ReadOnly Sjis As Text.Encoding = Text.Encoding.GetEncoding(932)
 
     Public Shared ReadOnly Property Cats As TheoryData(Of Integer, Type)
         Get
@@ -31,6 +30,41 @@ Public Class NoteTests
                 Assert.Contains("開始日", log)
                 Assert.Contains("ねこのメモ" & vbCrLf, log)
                 Assert.Equal("", Main.TextBox1.Text)
+            End Sub)
+    End Sub
+
+    ''' <summary>Pins a note with the chosen cat through Form1 and returns its window.</summary>
+    Private Shared Function Pin(Of T As Form)(cat As Integer, text As String) As T
+        Main.Show()
+        Main.編集ToolStripMenuItem.DropDownItems(cat).PerformClick()
+        Main.TextBox1.Text = text
+        Main.Button1.PerformClick()
+        Pump()
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    <Fact>
+    Public Sub EditWritesTheNewTextUnderTheSameNumberAndReopensTheSameCat()
+        Run(Sub()
+                SetValue("log", "1")
+                Dim first = Pin(Of Form5)(3, "寝るねこ")
+                Pin(Of Form5)(3, "ほかのねこ")
+                first.内容の変更ToolStripMenuItem.PerformClick()
+                Pump()
+                Dim editor = OpenForm(Of Form8)()
+                Assert.Equal("寝るねこ", editor.TextBox1.Text)
+                editor.TextBox1.Text = "起きたねこ"
+                editor.Button1.PerformClick()
+                Pump()
+
+                Assert.Equal("起きたねこ", IO.File.ReadAllText(texts & "\101.txt", Sjis))
+                Assert.Equal("ほかのねこ", IO.File.ReadAllText(texts & "\102.txt", Sjis))
+                Dim reopened = Application.OpenForms.OfType(Of Form5)().Single(Function(f) f.Label1.Text = "起きたねこ")
+                Assert.Equal("101", reopened.Label2.Text)
+                Assert.Equal(2, Application.OpenForms.OfType(Of Form5)().Count())
+                Dim log = IO.File.ReadAllText(loglog & "\log.txt", Sjis)
+                Assert.Contains("変更日", log)
+                Assert.Contains("（変更前）" & vbCrLf & "寝るねこ" & vbCrLf & "（変更後）" & vbCrLf & "起きたねこ", log)
             End Sub)
     End Sub
 End Class
