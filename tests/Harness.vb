@@ -89,6 +89,42 @@ Module Harness
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
     End Sub
 
+    ''' <summary>Pumps until the condition holds, as the window manager answers in its own time.</summary>
+    Public Sub WaitFor(condition As Func(Of Boolean))
+        Dim until = DateTime.Now.AddSeconds(5)
+        Do Until condition() OrElse DateTime.Now > until
+            Pump(20)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Runs an action that opens modal windows (a question, a dialog) and answers them in turn, as a
+    ''' person would: presses the button of the topmost one that is labelled with the next answer.
+    ''' </summary>
+    Public Sub Answering(action As Action, ParamArray answers() As String)
+        Dim pending As New Queue(Of String)(answers)
+        Dim clicker As New Timer With {.Interval = 100}
+        AddHandler clicker.Tick, Sub()
+                                     Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
+                                     If dialog Is Nothing OrElse pending.Count = 0 Then Return
+                                     Dim button = Buttons(dialog).FirstOrDefault(Function(b) b.Text.Replace("&", "") = pending.Peek())
+                                     If button Is Nothing Then Return
+                                     pending.Dequeue()
+                                     button.PerformClick()
+                                 End Sub
+        clicker.Start()
+        Try
+            action()
+        Finally
+            clicker.Dispose()
+        End Try
+        Assert.Empty(pending)
+    End Sub
+
+    Private Function Buttons(parent As Control) As IEnumerable(Of Button)
+        Return parent.Controls.OfType(Of Button)().Concat(parent.Controls.Cast(Of Control)().SelectMany(AddressOf Buttons))
+    End Function
+
     Public Function OpenForm(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().Single()
     End Function

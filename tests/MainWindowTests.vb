@@ -77,4 +77,133 @@ Public Class MainWindowTests
                 Assert.False(Main.ShowInTaskbar)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub EditMenuChoosesTheCat()
+        Run(Sub()
+                Main.Show()
+                Dim before = Main.PictureBox1.Image
+                Main.寝るねこToolStripMenuItem.PerformClick()
+
+                Assert.Equal({False, False, False, True, False, False}, Main.編集ToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().Select(Function(i) i.Checked))
+                Assert.Equal("5", Main.Label4.Text)
+                Assert.NotSame(before, Main.PictureBox1.Image)
+                Assert.Equal(New Size(102, 63), Main.PictureBox1.Size)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PictureMenuChoosesTheCat()
+        Run(Sub()
+                Main.Show()
+                Dim before = Main.PictureBox1.Image
+                Raise(Main.PictureBox1, "OnClick", EventArgs.Empty)
+                Assert.True(Main.ContextMenuStrip2.Visible)
+                Main.半ねこToolStripMenuItem1.PerformClick()
+
+                Assert.Equal({False, False, False, False, True, False}, Main.編集ToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().Select(Function(i) i.Checked))
+                Assert.Equal("6", Main.Label4.Text)
+                Assert.NotSame(before, Main.PictureBox1.Image)
+                Assert.Equal(New Size(77, 66), Main.PictureBox1.Size)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LogSwitchFlipsAndIsStored()
+        Run(Sub()
+                SetValue("log", "1")
+                Main.Show()
+                Main.ログをとるToolStripMenuItem.PerformClick()
+                Assert.False(Main.ログをとるToolStripMenuItem.Checked)
+                Assert.Equal("0", Value("log"))
+                Main.ログをとるToolStripMenuItem.PerformClick()
+                Assert.True(Main.ログをとるToolStripMenuItem.Checked)
+                Assert.Equal("1", Value("log"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClearingTheLogAsksFirst()
+        Run(Sub()
+                Main.Show()
+                Dim log = loglog & "\log.txt"
+                IO.File.WriteAllText(log, "ねこ", Sjis)
+                Answering(Sub() Main.ログのクリアToolStripMenuItem.PerformClick(), "No", "OK")
+                Assert.Equal("ねこ", IO.File.ReadAllText(log, Sjis))
+                Answering(Sub() Main.ログのクリアToolStripMenuItem.PerformClick(), "Yes", "OK")
+                Assert.Equal("", IO.File.ReadAllText(log, Sjis))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavingTheLogElsewhereCopiesItAndAsksBeforeOverwriting()
+        Run(Sub()
+                Main.Show()
+                IO.File.WriteAllText(loglog & "\log.txt", "ねこ", Sjis)
+                Dim folder = IO.Path.Combine(loglog, "elsewhere")
+                IO.Directory.CreateDirectory(folder)
+                Main.FolderBrowserDialog1.SelectedPath = folder
+                Answering(Sub() Main.ログを他の場所に保存ToolStripMenuItem.PerformClick(), "OK", "OK")
+                Assert.Equal("ねこ", IO.File.ReadAllText(folder & "/log.txt", Sjis))
+
+                IO.File.WriteAllText(loglog & "\log.txt", "新しいねこ", Sjis)
+                Answering(Sub() Main.ログを他の場所に保存ToolStripMenuItem.PerformClick(), "OK", "No", "OK")
+                Assert.Equal("ねこ", IO.File.ReadAllText(folder & "/log.txt", Sjis))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CloseHidesToTheTrayAndOpenBringsItBack()
+        Run(Sub()
+                Main.Show()
+                Pump()
+                Main.閉じるToolStripMenuItem.PerformClick()
+                WaitFor(Function() Main.WindowState = FormWindowState.Minimized)
+                Assert.Equal(FormWindowState.Minimized, Main.WindowState)
+                Assert.False(Main.ShowInTaskbar)
+
+                Main.付箋を開くToolStripMenuItem.PerformClick()
+                WaitFor(Function() Main.WindowState = FormWindowState.Normal)
+                Assert.Equal(FormWindowState.Normal, Main.WindowState)
+                Assert.True(Main.ShowInTaskbar)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuitStoresTheWayOfShutDownAndRemovesVisible()
+        Run(Sub()
+                Main.Show()
+                Assert.Equal("1", Value("Visible"))
+                Main.すべて終了させるToolStripMenuItem.PerformClick()
+                Assert.Equal("0", Value("shutdownWay"))
+                Assert.Null(Value("Visible"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ASecondLaunchsSignalBringsTheWindowBack()
+        Run(Sub()
+                Main.Show()
+                Pump()
+                Main.閉じるToolStripMenuItem.PerformClick()
+                WaitFor(Function() Main.WindowState = FormWindowState.Minimized)
+                SetValue("Visible", "0")
+                WaitFor(Function() "1".Equals(Value("Visible")) AndAlso Main.WindowState = FormWindowState.Normal)
+                Assert.Equal("1", Value("Visible"))
+                Assert.Equal(FormWindowState.Normal, Main.WindowState)
+                Assert.True(Main.ShowInTaskbar)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DraggingMovesTheMainWindowByTheMouse()
+        Run(Sub()
+                Main.Show()
+                Pump()
+                Dim start = Main.Location
+                Raise(Main, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 20, 0))
+                Raise(Main, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 15, 22, 0))
+                Assert.Equal(start + New Size(5, 2), Main.Location)
+            End Sub)
+    End Sub
 End Class
