@@ -19,18 +19,6 @@ Public Class Form1
         AddHandler Me.MouseDown, AddressOf Form1_MouseDown
     End Sub
 
-    Private loaded As Boolean
-
-    ''' <summary>
-    ''' Mono raises Load again each time the window handle is made anew, as a change of
-    ''' ShowInTaskbar does; Windows raises it once, and the start in Form1_Load must run once.
-    ''' </summary>
-    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
-        If loaded Then Return
-        loaded = True
-        MyBase.OnLoad(e)
-    End Sub
-
     ''' <summary>
     ''' Adds the files directly in folder that match searchPattern, without subfolders. Entries
     ''' already in files are kept.
@@ -178,6 +166,10 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again each time the window handle is made anew, as a change of
+        ' ShowInTaskbar does; Windows raises it once, and the start must run once.
+        If loaded Then Exit Sub
+        loaded = True
         NotifyIcon1.ContextMenuStrip = ContextMenuStrip1
         '初期色々設定---------
         Dim shutdownWay As Integer
@@ -615,6 +607,7 @@ Public Class Form1
 
 
     Private mousePoint As System.Drawing.Point
+    Private loaded As Boolean
 
     Private Sub 立つねこToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 立つねこToolStripMenuItem.Click
         立つねこToolStripMenuItem.Checked = True

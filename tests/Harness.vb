@@ -5,11 +5,15 @@
 ''' </summary>
 Module Harness
     Private ReadOnly work As New BlockingCollection(Of Action)
+    Private thrown As Exception
     ''' <summary>Code page 932, in which the program writes the notes and the log.</summary>
     Public ReadOnly Sjis As Text.Encoding = Text.Encoding.GetEncoding(932)
 
     Sub New()
         Registry.CurrentUser.CreateSubKey(regPlace).SetValue("Path", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/")
+        ' What a window's handler throws goes to the test, not to Mono's default, which closes every
+        ' window. Messages still queued for the windows that an earlier test disposed are let go.
+        AddHandler Application.ThreadException, Sub(sender, e) If Not TypeOf e.Exception Is ObjectDisposedException Then thrown = If(thrown, e.Exception)
         Dim ui As New Threading.Thread(Sub()
                                  For Each job In work.GetConsumingEnumerable()
                                      job()
@@ -27,7 +31,9 @@ Module Harness
             work.Add(Sub()
                          Try
                              Fresh()
+                             thrown = Nothing
                              body()
+                             If thrown IsNot Nothing Then ExceptionDispatchInfo.Capture(thrown).Throw()
                          Catch ex As Exception
                              failure = ExceptionDispatchInfo.Capture(ex)
                          End Try
@@ -42,7 +48,6 @@ Module Harness
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
-        ' Form1 leaves Mono's list of open forms once its handle is made anew.
         Global.dalrabex.My.MyProject.Forms.Form1 = Nothing
         Pump()
         Dim key = Registry.CurrentUser.CreateSubKey(regPlace)

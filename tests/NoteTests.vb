@@ -67,4 +67,60 @@ Public Class NoteTests
                 Assert.Contains("（変更前）" & vbCrLf & "寝るねこ" & vbCrLf & "（変更後）" & vbCrLf & "起きたねこ", log)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub DraggingANoteMovesItAndStoresItsPlace()
+        Run(Sub()
+                Dim note = Pin(Of Form2)(0, "ねこ")
+                Dim start = note.Location
+                Raise(note.Label1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 20, 0))
+                Raise(note.Label1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 17, 23, 0))
+                Assert.Equal(start + New Size(7, 3), note.Location)
+                Assert.Equal(CStr(note.Left), Value("LocationX", "101"))
+                Assert.Equal(CStr(note.Top), Value("LocationY", "101"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ResizingANoteSetsItsSizeAndStoresIt()
+        Run(Sub()
+                Dim note = Pin(Of Form4)(2, "ねこ")
+                note.大ToolStripMenuItem.PerformClick()
+                Assert.Equal(New Size(209, 355), note.Size)
+                Assert.Equal("3", Value("size", "101"))
+                note.小ToolStripMenuItem.PerformClick()
+                Assert.Equal(New Size(137, 233), note.Size)
+                Assert.Equal("1", Value("size", "101"))
+                note.中ToolStripMenuItem.PerformClick()
+                Assert.Equal(New Size(178, 300), note.Size)
+                Assert.Equal("2", Value("size", "101"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChangingTheFontTakesTheDialogsChoice()
+        Run(Sub()
+                Dim note = Pin(Of Form6)(4, "ねこ")
+                note.FontDialog1.Font = New Font(FontFamily.GenericSerif, 20, FontStyle.Bold)
+                Answering(Sub() note.フォントの変更ToolStripMenuItem.PerformClick(), "OK")
+                Assert.Equal(20, note.Label1.Font.Size)
+                Assert.True(note.Label1.Font.Bold)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PeelingANoteRemovesItsFileAndKeyAndLogsIt()
+        Run(Sub()
+                SetValue("log", "1")
+                Dim note = Pin(Of Form7)(5, "はがすねこ")
+                note.この付箋を閉じるToolStripMenuItem.PerformClick()
+
+                Assert.False(IO.File.Exists(texts & "\101.txt"))
+                Assert.Null(Registry.CurrentUser.OpenSubKey(regPlace & "\101"))
+                Assert.True(note.IsDisposed)
+                Dim log = IO.File.ReadAllText(loglog & "\log.txt", Sjis)
+                Assert.Contains("終了日", log)
+                Assert.EndsWith("はがすねこ" & vbCrLf, log)
+            End Sub)
+    End Sub
 End Class
