@@ -78,6 +78,14 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
+    ''' <summary>The cat at this place of the menus is the one checked, in Label4 and in a new picture.</summary>
+    Private Shared Sub AssertCat(index As Integer, before As Image, size As Size)
+        Assert.Equal(Enumerable.Range(0, 6).Select(Function(i) i = index), Main.編集ToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().Select(Function(i) i.Checked))
+        Assert.Equal(CStr(index + 2), Main.Label4.Text)
+        Assert.NotSame(before, Main.PictureBox1.Image)
+        Assert.Equal(size, Main.PictureBox1.Size)
+    End Sub
+
     <Fact>
     Public Sub EditMenuChoosesTheCat()
         Run(Sub()
@@ -85,10 +93,7 @@ Public Class MainWindowTests
                 Dim before = Main.PictureBox1.Image
                 Main.寝るねこToolStripMenuItem.PerformClick()
 
-                Assert.Equal({False, False, False, True, False, False}, Main.編集ToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().Select(Function(i) i.Checked))
-                Assert.Equal("5", Main.Label4.Text)
-                Assert.NotSame(before, Main.PictureBox1.Image)
-                Assert.Equal(New Size(102, 63), Main.PictureBox1.Size)
+                AssertCat(3, before, New Size(102, 63))
             End Sub)
     End Sub
 
@@ -101,10 +106,7 @@ Public Class MainWindowTests
                 Assert.True(Main.ContextMenuStrip2.Visible)
                 Main.半ねこToolStripMenuItem1.PerformClick()
 
-                Assert.Equal({False, False, False, False, True, False}, Main.編集ToolStripMenuItem.DropDownItems.Cast(Of ToolStripMenuItem)().Select(Function(i) i.Checked))
-                Assert.Equal("6", Main.Label4.Text)
-                Assert.NotSame(before, Main.PictureBox1.Image)
-                Assert.Equal(New Size(77, 66), Main.PictureBox1.Size)
+                AssertCat(4, before, New Size(77, 66))
             End Sub)
     End Sub
 
@@ -152,20 +154,29 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
+    ''' <summary>Shows Form1 and hides it to the tray with 閉じる.</summary>
+    Private Shared Sub HideToTheTray()
+        Main.Show()
+        Pump()
+        Main.閉じるToolStripMenuItem.PerformClick()
+        WaitFor(Function() Main.WindowState = FormWindowState.Minimized)
+    End Sub
+
+    Private Shared Sub AssertShown()
+        Assert.Equal(FormWindowState.Normal, Main.WindowState)
+        Assert.True(Main.ShowInTaskbar)
+    End Sub
+
     <Fact>
     Public Sub CloseHidesToTheTrayAndOpenBringsItBack()
         Run(Sub()
-                Main.Show()
-                Pump()
-                Main.閉じるToolStripMenuItem.PerformClick()
-                WaitFor(Function() Main.WindowState = FormWindowState.Minimized)
+                HideToTheTray()
                 Assert.Equal(FormWindowState.Minimized, Main.WindowState)
                 Assert.False(Main.ShowInTaskbar)
 
                 Main.付箋を開くToolStripMenuItem.PerformClick()
                 WaitFor(Function() Main.WindowState = FormWindowState.Normal)
-                Assert.Equal(FormWindowState.Normal, Main.WindowState)
-                Assert.True(Main.ShowInTaskbar)
+                AssertShown()
             End Sub)
     End Sub
 
@@ -183,15 +194,11 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ASecondLaunchsSignalBringsTheWindowBack()
         Run(Sub()
-                Main.Show()
-                Pump()
-                Main.閉じるToolStripMenuItem.PerformClick()
-                WaitFor(Function() Main.WindowState = FormWindowState.Minimized)
+                HideToTheTray()
                 SetValue("Visible", "0")
                 WaitFor(Function() "1".Equals(Value("Visible")) AndAlso Main.WindowState = FormWindowState.Normal)
                 Assert.Equal("1", Value("Visible"))
-                Assert.Equal(FormWindowState.Normal, Main.WindowState)
-                Assert.True(Main.ShowInTaskbar)
+                AssertShown()
             End Sub)
     End Sub
 
