@@ -8,17 +8,23 @@ Public Class NoteTests
         End Get
     End Property
 
+    ''' <summary>Pins a note with the chosen cat through Form1 and returns its window.</summary>
+    Private Shared Function Pin(Of T As Form)(cat As Integer, text As String) As T
+        Main.Show()
+        Main.編集ToolStripMenuItem.DropDownItems(cat).PerformClick()
+        Main.TextBox1.Text = text
+        Main.Button1.PerformClick()
+        Pump()
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
     <Theory, MemberData(NameOf(Cats))>
     Public Sub PinOpensTheCatsNoteAndStoresIt(cat As Integer, form As Type)
         Run(Sub()
                 SetValue("log", "1")
-                Main.Show()
-                Main.編集ToolStripMenuItem.DropDownItems(cat).PerformClick()
-                Main.TextBox1.Text = "ねこのメモ"
-                Main.Button1.PerformClick()
-                Pump()
+                Dim note = Pin(Of Form)(cat, "ねこのメモ")
 
-                Dim note = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.GetType() Is form)
+                Assert.IsType(form, note)
                 Assert.True(note.Visible)
                 Assert.Equal("ねこのメモ", note.Controls("Label1").Text)
                 Assert.Equal("ねこのメモ", IO.File.ReadAllText(texts & "\101.txt", Sjis))
@@ -32,16 +38,6 @@ Public Class NoteTests
                 Assert.Equal("", Main.TextBox1.Text)
             End Sub)
     End Sub
-
-    ''' <summary>Pins a note with the chosen cat through Form1 and returns its window.</summary>
-    Private Shared Function Pin(Of T As Form)(cat As Integer, text As String) As T
-        Main.Show()
-        Main.編集ToolStripMenuItem.DropDownItems(cat).PerformClick()
-        Main.TextBox1.Text = text
-        Main.Button1.PerformClick()
-        Pump()
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
 
     <Fact>
     Public Sub EditWritesTheNewTextUnderTheSameNumberAndReopensTheSameCat()
