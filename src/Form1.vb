@@ -712,8 +712,8 @@ Public Class Form1
 
     Private Sub 付箋を開くToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 付箋を開くToolStripMenuItem.Click
 
-        ShowInTaskbar = True
         WindowState = FormWindowState.Normal
+        ShowInTaskbar = True
 
     End Sub
 
@@ -734,8 +734,8 @@ Public Class Form1
         visibled = softKey.GetValue("Visible")
 
         If visibled = 0 Then
-            ShowInTaskbar = True
             WindowState = FormWindowState.Normal
+            ShowInTaskbar = True
             ' Put back to "1" so each request restores the window only once.
             softKey.SetValue("Visible", CStr("1"))
         Else
@@ -745,13 +745,13 @@ Public Class Form1
     End Sub
 
     Private Sub NotifyIcon1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.Click
-        ShowInTaskbar = True
         WindowState = FormWindowState.Normal
+        ShowInTaskbar = True
     End Sub
 
     Private Sub NotifyIcon1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.DoubleClick
-        ShowInTaskbar = True
         WindowState = FormWindowState.Normal
+        ShowInTaskbar = True
     End Sub
 
     Private Sub 閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 閉じるToolStripMenuItem.Click

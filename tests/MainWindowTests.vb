@@ -162,9 +162,15 @@ Public Class MainWindowTests
         WaitFor(Function() Main.WindowState = FormWindowState.Minimized)
     End Sub
 
+    ''' <summary>
+    ''' Lets the window manager answer first. It gives the focus to a window that it shows, and none
+    ''' to one that it keeps iconic, which Mono's WindowState may still read as Normal.
+    ''' </summary>
     Private Shared Sub AssertShown()
+        Pump(1000)
         Assert.Equal(FormWindowState.Normal, Main.WindowState)
         Assert.True(Main.ShowInTaskbar)
+        Assert.Same(Main, Form.ActiveForm)
     End Sub
 
     <Fact>
