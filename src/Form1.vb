@@ -314,9 +314,6 @@ Public Class Form1
                     ' page 932.
                     TextBox1.Text = sr.ReadToEnd()
                     sr.Close()
-                    ' The old file is deleted before the new one is written. When the old and new
-                    ' names match (101.txt at i = 0), the order keeps the rewritten file.
-                    System.IO.File.Delete(jPath)
 
 
                     'レジストリデータを書きこむ
@@ -336,10 +333,19 @@ Public Class Form1
                     registryKey = Registry.CurrentUser.OpenSubKey( _
                         "Software\dalrabex" & "\" & subKeyName, False)
 
+                    ' The number is taken first, so a new note is numbered past one without a
+                    ' subkey.
+                    aika = i + 1 + 100
+
                     'サブキーがない時は終了
+                    ' A note without a subkey keeps its file and shows no window; the rest go on.
                     If registryKey Is Nothing Then
-                        Exit Sub
+                        Continue For
                     End If
+
+                    ' The old file is deleted before the new one is written. When the old and new
+                    ' names match (101.txt at i = 0), the order keeps the rewritten file.
+                    System.IO.File.Delete(jPath)
 
                     ' The values are stored as strings and pass through the hidden TextBoxes. CInt
                     ' turns a missing value into 0.
@@ -360,8 +366,6 @@ Public Class Form1
                     sizeControl = TextBox5.Text
 
                     'newform
-
-                    aika = i + 1 + 100
 
                     ' form is a string compared with numbers, so VB converts it. A value outside
                     ' 2–7 shows no window, but the note is still written back.
@@ -503,7 +507,6 @@ Public Class Form1
 
                     TextBox1.Text = sr.ReadToEnd()
                     sr.Close()
-                    System.IO.File.Delete(jPath)
 
 
                     'レジストリデータを書きこむ
@@ -521,10 +524,14 @@ Public Class Form1
                     registryKey = Registry.CurrentUser.OpenSubKey( _
                         "Software\dalrabex" & "\" & subKeyName, False)
 
+                    aika = i + 1 + 100
+
                     'サブキーがない時は終了
                     If registryKey Is Nothing Then
-                        Exit Sub
+                        Continue For
                     End If
+
+                    System.IO.File.Delete(jPath)
 
                     TextBox2.Text = CInt(registryKey.GetValue("LocationX"))
                     TextBox3.Text = CInt(registryKey.GetValue("LocationY"))
@@ -543,8 +550,6 @@ Public Class Form1
                     sizeControl = TextBox5.Text
 
                     'newform
-
-                    aika = i + 1 + 100
 
                     If form = 2 Then
                         form2.Show()

@@ -64,8 +64,6 @@ Public Class Form8
         ' log.
         Label1.Text = TextBox1.Text
         TextFile.Close()
-        ' The file exists again only once Button1_Click writes it.
-        IO.File.Delete(dai)
         Dim regkey2 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\dalrabex\" & all, _
             False)
         If regkey2 Is Nothing Then
@@ -130,6 +128,8 @@ Public Class Form8
 
         'ファイルに保存。
         dai = texts & "\" & all & ".txt"
+        ' The old file goes only when the new text is saved, so closing without saving keeps it.
+        IO.File.Delete(dai)
         Dim writer As New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(932))
         writer.Write(TextBox1.Text)
         writer.Close()

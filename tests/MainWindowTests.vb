@@ -65,14 +65,31 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub StartKeepsANoteWithoutItsKeyAndNumbersNewNotesPastIt()
+        Run(Sub()
+                LeaveNote(101, "ねこ", 2, 2)
+                IO.File.WriteAllText(texts & "\102.txt", "鍵のないねこ", Sjis)
+                Main.Show()
+                Pump()
+                Main.TextBox1.Text = "新しいねこ"
+                Main.Button1.PerformClick()
+
+                Assert.Equal("鍵のないねこ", IO.File.ReadAllText(texts & "\102.txt", Sjis))
+                Assert.Equal("新しいねこ", IO.File.ReadAllText(texts & "\103.txt", Sjis))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StartAfterAWindowsShutDownRestoresTheNotesHiddenInTheTray()
         Run(Sub()
                 SetValue("shutdownWay", "1")
                 LeaveNote(150, "ねこ", 4, 2)
+                IO.File.WriteAllText(texts & "\160.txt", "鍵のないねこ", Sjis)
                 Main.Show()
                 Pump()
 
                 Assert.Equal("ねこ", OpenForm(Of Form4)().Label1.Text)
+                Assert.Equal("鍵のないねこ", IO.File.ReadAllText(texts & "\160.txt", Sjis))
                 Assert.Equal(FormWindowState.Minimized, Main.WindowState)
                 Assert.False(Main.ShowInTaskbar)
             End Sub)

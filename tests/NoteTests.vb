@@ -61,6 +61,10 @@ Public Class NoteTests
                 Dim log = IO.File.ReadAllText(loglog & "\log.txt", Sjis)
                 Assert.Contains("変更日", log)
                 Assert.Contains("（変更前）" & vbCrLf & "寝るねこ" & vbCrLf & "（変更後）" & vbCrLf & "起きたねこ", log)
+
+                reopened.内容の変更ToolStripMenuItem.PerformClick()
+                OpenForm(Of Form8)().Close()
+                Assert.Equal("起きたねこ", IO.File.ReadAllText(texts & "\101.txt", Sjis))
             End Sub)
     End Sub
 
