@@ -630,6 +630,7 @@ Public Class Form1
         ' gives 322 + 102 and 190 + 63.
         PictureBox1.Size = New System.Drawing.Size(52, 75)
         PictureBox1.Location = New System.Drawing.Point(372, 178)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form2-1.bmp")
     End Sub
 
@@ -645,6 +646,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(77, 81)
         PictureBox1.Location = New System.Drawing.Point(347, 172)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form3-1.bmp")
     End Sub
 
@@ -660,6 +662,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(52, 75)
         PictureBox1.Location = New System.Drawing.Point(372, 178)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form4-1.bmp")
     End Sub
 
@@ -675,6 +678,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(102, 63)
         PictureBox1.Location = New System.Drawing.Point(322, 190)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form5-1.bmp")
     End Sub
 
@@ -690,6 +694,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(77, 66)
         PictureBox1.Location = New System.Drawing.Point(347, 187)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form6-1.bmp")
 
     End Sub
@@ -706,6 +711,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(52, 75)
         PictureBox1.Location = New System.Drawing.Point(372, 178)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form7-1.bmp")
     End Sub
 
@@ -746,6 +752,7 @@ Public Class Form1
         Else
 
         End If
+        softKey.Close()
 
     End Sub
 
@@ -856,6 +863,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(52, 75)
         PictureBox1.Location = New System.Drawing.Point(372, 178)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form2-1.bmp")
     End Sub
 
@@ -871,6 +879,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(77, 81)
         PictureBox1.Location = New System.Drawing.Point(347, 172)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form3-1.bmp")
     End Sub
 
@@ -886,6 +895,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(52, 75)
         PictureBox1.Location = New System.Drawing.Point(372, 178)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form4-1.bmp")
     End Sub
 
@@ -901,6 +911,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(102, 63)
         PictureBox1.Location = New System.Drawing.Point(322, 190)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form5-1.bmp")
     End Sub
 
@@ -916,6 +927,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(77, 66)
         PictureBox1.Location = New System.Drawing.Point(347, 187)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form6-1.bmp")
     End Sub
 
@@ -931,6 +943,7 @@ Public Class Form1
 
         PictureBox1.Size = New System.Drawing.Size(52, 75)
         PictureBox1.Location = New System.Drawing.Point(372, 178)
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = System.Drawing.Image.FromFile(Pictures & "\" & "form7-1.bmp")
     End Sub
 

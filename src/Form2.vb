@@ -70,6 +70,7 @@ Public Class Form2
             ' be set before any registry write.
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(2))
+            reg.Close()
 
 
         ElseIf Form1.TextBox5.Text = "1" Then
@@ -87,6 +88,7 @@ Public Class Form2
 
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(1))
+            reg.Close()
 
         ElseIf Form1.TextBox5.Text = "3" Then
             '大
@@ -104,6 +106,7 @@ Public Class Form2
 
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(3))
+            reg.Close()
         End If
 
 
@@ -124,6 +127,7 @@ Public Class Form2
         FormName = 2
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" + Label2.Text)
         reg.SetValue("FormName", FormName)
+        reg.Close()
 
         IsAeroEnabled()
 
@@ -243,12 +247,14 @@ Public Class Form2
         Dim bmp As New Bitmap(Pictures & "\form2-3.bmp")
         Dim transparent As Color = bmp.GetPixel(0, 0)
         bmp.MakeTransparent(transparent)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmp
         Me.BackColor = transparent
 
         Me.TransparencyKey = transparent
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(3))
+        reg.Close()
 
     End Sub
 
@@ -260,6 +266,7 @@ Public Class Form2
         Dim bmp As New Bitmap(Pictures & "\form2-2.bmp")
         Dim transparent As Color = bmp.GetPixel(0, 0)
         bmp.MakeTransparent(transparent)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmp
         Me.BackColor = transparent
 
@@ -267,6 +274,7 @@ Public Class Form2
 
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(2))
+        reg.Close()
     End Sub
 
     Private Sub 小ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 小ToolStripMenuItem.Click
@@ -276,6 +284,7 @@ Public Class Form2
         Dim transparent1 As Color = bmp1.GetPixel(0, 0)
         bmp1.MakeTransparent(transparent1)
         Me.Size = New Size(156, 226)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmp1
 
         Label1.Size = New Size(98, 68)
@@ -286,6 +295,7 @@ Public Class Form2
         Me.TransparencyKey = transparent1
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(1))
+        reg.Close()
     End Sub
 
 

@@ -54,6 +54,7 @@ Public Class Form3
             ' small, 2 medium, 3 large.
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(2))
+            reg.Close()
         ElseIf Form1.TextBox5.Text = "1" Then
             Dim bmp As Bitmap = New Bitmap(Pictures & "\form3-1.bmp")
             '左上のピクセルの色を透過色として設定する
@@ -68,6 +69,7 @@ Public Class Form3
             Me.TransparencyKey = c
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(1))
+            reg.Close()
         ElseIf Form1.TextBox5.Text = "3" Then
             Dim bmp As Bitmap = New Bitmap(Pictures & "\form3-3.bmp")
             '左上のピクセルの色を透過色として設定する
@@ -82,6 +84,7 @@ Public Class Form3
             Me.TransparencyKey = c
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(3))
+            reg.Close()
         End If
 
         If Form1.TextBox2.Text = "" Then
@@ -117,6 +120,7 @@ Public Class Form3
         Dim home As String = 3
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("FormName", home)
+        reg.Close()
     End Sub
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
@@ -220,6 +224,7 @@ Public Class Form3
         Dim c As Color = bmp.GetPixel(0, 0)
         bmp.MakeTransparent(c)
         Me.Size = New Size(269, 291)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmp
         Label1.Size = New Size(215, 81)
         Label1.Location = New Point(22, 160)
@@ -228,6 +233,7 @@ Public Class Form3
         Me.TransparencyKey = c
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(3))
+        reg.Close()
     End Sub
 
     Private Sub 中ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中ToolStripMenuItem.Click
@@ -238,6 +244,7 @@ Public Class Form3
         Dim c As Color = bmp.GetPixel(0, 0)
         bmp.MakeTransparent(c)
         Me.Size = New Size(220, 242)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmp
         Label1.Size = New Size(174, 66)
         Label1.Location = New Point(25, 131)
@@ -247,6 +254,7 @@ Public Class Form3
 
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(2))
+        reg.Close()
     End Sub
 
     Private Sub 小ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 小ToolStripMenuItem.Click
@@ -255,6 +263,7 @@ Public Class Form3
         Dim c As Color = bmp.GetPixel(0, 0)
         bmp.MakeTransparent(c)
         Me.Size = New Size(174, 188)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmp
         Label1.Size = New Size(132, 50)
         Label1.Location = New Point(24, 102)
@@ -263,6 +272,7 @@ Public Class Form3
         Me.TransparencyKey = c
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(1))
+        reg.Close()
     End Sub
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click

@@ -63,6 +63,7 @@ Public Class Form4
                                          Label2.Text)
 
             reg.SetValue("size", "2")
+            reg.Close()
 
         ElseIf Form1.TextBox5.Text = "1" Then
             Dim bmq As New Bitmap(Pictures + "\form4-1.bmp")
@@ -80,6 +81,7 @@ Public Class Form4
 
 
             reg.SetValue("size", "1")
+            reg.Close()
 
         ElseIf Form1.TextBox5.Text = "3" Then
             Dim bmq As New Bitmap(Pictures + "\form4-3.bmp")
@@ -95,6 +97,7 @@ Public Class Form4
             reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\dalrabex\" &
                                          Label2.Text)
             reg.SetValue("size", "3")
+            reg.Close()
 
         Else
         End If
@@ -139,6 +142,7 @@ Public Class Form4
                                          Label2.Text)
 
         reg.SetValue("FormName", FormName)
+        reg.Close()
 
     End Sub
 
@@ -228,6 +232,7 @@ Public Class Form4
         Dim ck As Color = bmq.GetPixel(0, 0)
         bmq.MakeTransparent(ck)
         Me.Size = New Size(209, 355)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmq
         Label1.Size = New Size(108, 119)
         Label1.Location = New Point(37, 148)
@@ -237,6 +242,7 @@ Public Class Form4
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\dalrabex\" &
                                          Label2.Text)
         reg.SetValue("size", "3")
+        reg.Close()
     End Sub
 
     '付箋中
@@ -245,6 +251,7 @@ Public Class Form4
         Dim ck As Color = bmq.GetPixel(0, 0)
         bmq.MakeTransparent(ck)
         Me.Size = New Size(178, 300)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmq
         Label1.Size = New Size(89, 97)
         Label1.Location = New Point(34, 132)
@@ -255,6 +262,7 @@ Public Class Form4
                                          Label2.Text)
 
         reg.SetValue("size", "2")
+        reg.Close()
     End Sub
 
     '付箋小
@@ -263,6 +271,7 @@ Public Class Form4
         Dim ck As Color = bmq.GetPixel(0, 0)
         bmq.MakeTransparent(ck)
         Me.Size = New Size(137, 233)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmq
         Label1.Size = New Size(68, 77)
         Label1.Location = New Point(27, 102)
@@ -274,6 +283,7 @@ Public Class Form4
 
 
         reg.SetValue("size", "1")
+        reg.Close()
     End Sub
 
     '付箋座標取得

@@ -62,6 +62,7 @@ Public Class Form5
             ' and an empty TextBox5 is treated as 2.
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(2))
+            reg.Close()
         ElseIf (Form1.TextBox5.Text = "1") Then
 
             Dim btmp As New Bitmap(Pictures & "\form5-1.bmp")
@@ -77,6 +78,7 @@ Public Class Form5
 
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(1))
+            reg.Close()
         ElseIf (Form1.TextBox5.Text = "3") Then
             Dim btmp As New Bitmap(Pictures & "\form5-3.bmp")
             Dim color As Color = btmp.GetPixel(0, 0)
@@ -91,6 +93,7 @@ Public Class Form5
 
             reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(3))
+            reg.Close()
         End If
 
         If Form1.TextBox2.Text = "" Then
@@ -130,6 +133,7 @@ Public Class Form5
         ff = 5
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("FormName", ff)
+        reg.Close()
 
     End Sub
 
@@ -216,6 +220,7 @@ Public Class Form5
         btmp.MakeTransparent(Color)
 
         Me.Size = New Size(334, 198)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = btmp
         Label1.Size = New Size(108, 82)
         Label1.Location = New Point(173, 85)
@@ -224,6 +229,7 @@ Public Class Form5
 
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(3))
+        reg.Close()
     End Sub
 
     Private Sub 中ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中ToolStripMenuItem.Click
@@ -232,6 +238,7 @@ Public Class Form5
         btmp.MakeTransparent(Color)
 
         Me.Size = New Size(298, 176)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = btmp
         Label1.Size = New Size(91, 79)
         Label1.Location = New Point(155, 70)
@@ -240,6 +247,7 @@ Public Class Form5
 
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(2))
+        reg.Close()
     End Sub
 
     Private Sub 小ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 小ToolStripMenuItem.Click
@@ -248,6 +256,7 @@ Public Class Form5
         btmp.MakeTransparent(Color)
 
         Me.Size = New Size(246, 146)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = btmp
         Label1.Size = New Size(77, 66)
         Label1.Location = New Point(128, 57)
@@ -256,6 +265,7 @@ Public Class Form5
 
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(1))
+        reg.Close()
     End Sub
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click

@@ -51,6 +51,7 @@ Public Class Form6
             reg = Registry.CurrentUser.CreateSubKey _
                                                                                       ("Software\dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(2))
+            reg.Close()
         Else
             If Form1.TextBox5.Text = "1" Then
                 Dim bmpB As New Bitmap(Pictures + "\form6-1.bmp")
@@ -67,6 +68,7 @@ Public Class Form6
                 reg = Registry.CurrentUser.CreateSubKey _
                                                                                          ("Software\dalrabex\" & Label2.Text)
                 reg.SetValue("size", CStr(1))
+                reg.Close()
             Else
                 If Form1.TextBox5.Text = "3" Then
                     Dim bmpB As New Bitmap(Pictures + "\form6-3.bmp")
@@ -83,6 +85,7 @@ Public Class Form6
                     reg = Registry.CurrentUser.CreateSubKey _
                                                                                              ("Software\dalrabex\" & Label2.Text)
                     reg.SetValue("size", CStr(3))
+                    reg.Close()
                 End If
             End If
         End If
@@ -122,6 +125,7 @@ Public Class Form6
         name = 6
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
         reg.SetValue("FormName", CStr(name))
+        reg.Close()
     End Sub
 
     Private Sub この付箋を閉じるToolStripMenuItem_Click(ByVal sender As System.Object, _
@@ -217,6 +221,7 @@ Public Class Form6
         bmpB.MakeTransparent(b)
         ' Large uses the same values as code "3" in Load. Keep the two in step.
         Me.Size = New Size(298, 241)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmpB
         Label1.Size = New Size(149, 201)
         Label1.Location = New Point(137, 19)
@@ -225,6 +230,7 @@ Public Class Form6
         reg = Registry.CurrentUser.CreateSubKey _
                                                                   ("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(3))
+        reg.Close()
     End Sub
 
     Private Sub 中ToolStripMenuItem_Click(ByVal sender As System.Object, _
@@ -237,6 +243,7 @@ Public Class Form6
         bmpB.MakeTransparent(b)
         ' Medium uses the same values as code "2" in Load.
         Me.Size = New Size(249, 197)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmpB
         Label1.Size = New Size(120, 160)
         Label1.Location = New Point(117, 18)
@@ -246,6 +253,7 @@ Public Class Form6
         reg = Registry.CurrentUser.CreateSubKey _
                                                                   ("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(2))
+        reg.Close()
     End Sub
 
     Private Sub 小ToolStripMenuItem_Click(ByVal sender As System.Object, _
@@ -258,6 +266,7 @@ Public Class Form6
         bmpB.MakeTransparent(b)
         ' Small uses the same values as code "1" in Load.
         Me.Size = New Size(200, 159)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = bmpB
         Label1.Size = New Size(95, 122)
         Label1.Location = New Point(93, 19)
@@ -267,6 +276,7 @@ Public Class Form6
         reg = Registry.CurrentUser.CreateSubKey _
                                                                   ("Software\dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(1))
+        reg.Close()
 
     End Sub
 

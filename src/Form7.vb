@@ -54,6 +54,7 @@ Public Class Form7
             '↓個々の付箋について、その大きさの保存
             reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(2))
+            reg.Close()
         ElseIf Form1.TextBox5.Text = "1" Then
             Dim formpic As Bitmap = New Bitmap(Pictures + "\form7-1.bmp")
             Dim colortrans As Color = formpic.GetPixel(0, 0)
@@ -71,6 +72,7 @@ Public Class Form7
             '↓個々の付箋について、その大きさの保存
             reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(1))
+            reg.Close()
         ElseIf Form1.TextBox5.Text = "3" Then
             Dim formpic As Bitmap = New Bitmap(Pictures + "\form7-3.bmp")
             Dim colortrans As Color = formpic.GetPixel(0, 0)
@@ -87,6 +89,7 @@ Public Class Form7
             '↓個々の付箋について、その大きさの保存
             reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
             reg.SetValue("size", CStr(3))
+            reg.Close()
         End If
 
         If Form1.TextBox2.Text = "" Then
@@ -126,6 +129,7 @@ Public Class Form7
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
         ' "7" records that this note is shown by Form7.
         reg.SetValue("FormName", namae)
+        reg.Close()
 
     End Sub
 
@@ -222,6 +226,7 @@ Public Class Form7
 
 
         Me.Size = New Size(252, 323)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = formpic
         Label1.Size = New Size(208, 280)
         Label1.Location = New Point(32, 23)
@@ -232,6 +237,7 @@ Public Class Form7
         '↓個々の付箋について、その大きさの保存
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(3))
+        reg.Close()
 
     End Sub
 
@@ -243,6 +249,7 @@ Public Class Form7
         formpic.MakeTransparent(colortrans)
 
         Me.Size = New Size(200, 260)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = formpic
         Label1.Size = New Size(165, 221)
         Label1.Location = New Point(23, 19)
@@ -253,6 +260,7 @@ Public Class Form7
         '↓個々の付箋について、その大きさの保存
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(2))
+        reg.Close()
 
 
     End Sub
@@ -265,6 +273,7 @@ Public Class Form7
         formpic.MakeTransparent(colortrans)
 
         Me.Size = New Size(152, 196)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = formpic
         Label1.Size = New Size(118, 159)
         Label1.Location = New Point(22, 22)
@@ -275,6 +284,7 @@ Public Class Form7
         '↓個々の付箋について、その大きさの保存
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
         reg.SetValue("size", CStr(1))
+        reg.Close()
 
 
     End Sub

@@ -85,6 +85,7 @@ Public Class Form8
             Form1.TextBox3.Text = CStr(CInt(regkey2.GetValue("LocationY")))
             Form1.TextBox4.Text = CStr(CInt(regkey2.GetValue("FormName")))
             Form1.TextBox5.Text = CStr(CInt(regkey2.GetValue("size")))
+            regkey2.Close()
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
