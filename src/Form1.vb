@@ -46,9 +46,9 @@ Public Class Form1
         Dim registryName As String
 
 
-        ' aika goes up before the file name is built, so each pinned note gets the next number.
-        ' For example, 105 writes texts\105.txt.
-        aika = aika + 1
+        ' noteNumber goes up before the file name is built, so each pinned note gets the next
+        ' number. For example, 105 writes texts\105.txt.
+        noteNumber = noteNumber + 1
 
         'メモ帳にテキストを記録する---------
         If 立つねこToolStripMenuItem.Checked = True Then    '立つねこ状態なら
@@ -67,7 +67,7 @@ Public Class Form1
             form7.Show()
         End If
         'ファイルパスを設定する
-        registryName = texts & "\" & aika & ".txt"
+        registryName = texts & "\" & noteNumber & ".txt"
 
         '書き込むファイルが既に存在している場合は、上書きする
         'ファイルが存在しない場合は、ファイルを新規作成する
@@ -82,7 +82,7 @@ Public Class Form1
         If ログをとるToolStripMenuItem.Checked = True Then
             Dim logName As String
 
-            logName = loglog & "\" & "log.txt"
+            logName = logFolder & "\" & "log.txt"
 
             ' True appends, so each pinned note adds a date line and its text to the end of
             ' log.txt.
@@ -213,14 +213,14 @@ Public Class Form1
         End If
 
         'ログのファイル存在確認
-        If System.IO.File.Exists(loglog & "\" & "log.txt") Then
+        If System.IO.File.Exists(logFolder & "\" & "log.txt") Then
             'ファイルが存在しているときの処理
         Else
             'ファイルが存在していないときの処理
             System.IO.Directory.CreateDirectory(texts)
             ' Opened and closed at once to leave an empty log, so later appends and "ログを見る" find a
             ' file. Shift_JIS is the same encoding as code page 932 used elsewhere.
-            Dim sw2 As New StreamWriter(loglog & "\" & "log.txt", True, System.Text.Encoding.GetEncoding("Shift_Jis"))
+            Dim sw2 As New StreamWriter(logFolder & "\" & "log.txt", True, System.Text.Encoding.GetEncoding("Shift_Jis"))
             sw2.Close()
         End If
         '正常終了でない場合shutdownway=1になる
@@ -335,7 +335,7 @@ Public Class Form1
 
                     ' The number is taken first, so a new note is numbered past one without a
                     ' subkey.
-                    aika = i + 1 + 100
+                    noteNumber = i + 1 + 100
 
                     'サブキーがない時は終了
                     ' A note without a subkey keeps its file and shows no window; the rest go on.
@@ -391,7 +391,7 @@ Public Class Form1
 
 
                     '書き込むファイルのパスをセット
-                    registryName = texts & "\" & aika & ".txt"
+                    registryName = texts & "\" & noteNumber & ".txt"
 
                     '書き込むファイルが既に存在している場合は、上書き
                     'する。ファイルが存在しない場合は、ファイルを新規
@@ -406,7 +406,7 @@ Public Class Form1
                     'レジストリ書き込みセクション
                     Dim registryKey2 As Microsoft.Win32.RegistryKey
                     registryKey2 = Registry.CurrentUser.CreateSubKey( _
-                        "Software\dalrabex" & "\" & aika, _
+                        "Software\dalrabex" & "\" & noteNumber, _
                         RegistryKeyPermissionCheck.Default)
                     'キーを設定
                     registryKey2.SetValue("LocationX", lox)
@@ -524,7 +524,7 @@ Public Class Form1
                     registryKey = Registry.CurrentUser.OpenSubKey( _
                         "Software\dalrabex" & "\" & subKeyName, False)
 
-                    aika = i + 1 + 100
+                    noteNumber = i + 1 + 100
 
                     'サブキーがない時は終了
                     If registryKey Is Nothing Then
@@ -570,7 +570,7 @@ Public Class Form1
 
 
                     '書き込むファイルのパスをセット
-                    registryName = texts & "\" & aika & ".txt"
+                    registryName = texts & "\" & noteNumber & ".txt"
 
                     '書き込むファイルが既に存在している場合は、上書き
                     'する。ファイルが存在しない場合は、ファイルを新規
@@ -585,7 +585,7 @@ Public Class Form1
                     'レジストリ書き込みセクション
                     Dim registryKey2 As Microsoft.Win32.RegistryKey
                     registryKey2 = Registry.CurrentUser.CreateSubKey( _
-                        "Software\dalrabex" & "\" & aika, _
+                        "Software\dalrabex" & "\" & noteNumber, _
                         RegistryKeyPermissionCheck.Default)
                     'キーを設定
                     registryKey2.SetValue("LocationX", lox)
@@ -794,7 +794,7 @@ Public Class Form1
 
     Private Sub ログを見るToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ログを見るToolStripMenuItem1.Click
         Dim pStartInfo As New System.Diagnostics.ProcessStartInfo()
-        pStartInfo.FileName = loglog & "\" & "log.txt"
+        pStartInfo.FileName = logFolder & "\" & "log.txt"
         ' "open" starts whatever program Windows has set for .txt files.
         pStartInfo.Verb = "open"
 
@@ -808,7 +808,7 @@ Public Class Form1
                                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If Ry = Windows.Forms.DialogResult.Yes Then
             Dim logName As String
-            logName = loglog & "\" & "log.txt"
+            logName = logFolder & "\" & "log.txt"
             'メモ帳にテキストを記録する---------
             Dim sw As New System.IO.StreamWriter(logName, False, System.Text.Encoding.GetEncoding(932))
 
@@ -830,13 +830,13 @@ Public Class Form1
                 Dim Ry As DialogResult = MessageBox.Show("同名のファイルが存在します。上書きしますか？", "dalrabex", _
                                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If Ry = Windows.Forms.DialogResult.Yes Then
-                    File.Copy(loglog & "\" & "log.txt", FolderBrowserDialog1.SelectedPath + "\" + "log.txt", True)
+                    File.Copy(logFolder & "\" & "log.txt", FolderBrowserDialog1.SelectedPath + "\" + "log.txt", True)
                     MsgBox("保存しました。")
                 Else
                     MsgBox("キャンセルされました。")
                 End If
             Else
-                File.Copy(loglog & "\" & "log.txt", FolderBrowserDialog1.SelectedPath + "\" + "log.txt", True)
+                File.Copy(logFolder & "\" & "log.txt", FolderBrowserDialog1.SelectedPath + "\" + "log.txt", True)
                 MsgBox("保存しました。")
             End If
         End If

@@ -27,9 +27,9 @@ Public Class Form2
     Private Sub Form2_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
 
         Dim form8 As New Form8
-        count = 1
+        editing = 1
         ' CInt throws if Label2 does not hold a whole number.
-        all = CInt(Label2.Text)
+        editNumber = CInt(Label2.Text)
         form8.Show()
         Me.Close()
 
@@ -37,12 +37,12 @@ Public Class Form2
 
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' When count is 1 the id comes from all, which the edit handlers set to this note's id, so
-        ' a reopened note reuses the same registry key and text file.
-        If count = 1 Then
-            Label2.Text = all
+        ' When editing is 1 the id comes from editNumber, which the edit handlers set to this note's
+        ' id, so a reopened note reuses the same registry key and text file.
+        If editing = 1 Then
+            Label2.Text = editNumber
         Else
-            Label2.Text = aika
+            Label2.Text = noteNumber
         End If
         Label1.Text = Form1.TextBox1.Text
 
@@ -157,7 +157,7 @@ Public Class Form2
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
             'ログ-------------------------------------------------------------------
-            Dim path_log As String = loglog & "\log.txt"
+            Dim path_log As String = logFolder & "\log.txt"
             ' The log is appended to, never overwritten, and written in code page 932.
             Dim sw As New System.IO.StreamWriter(path_log, True, System.Text.Encoding.GetEncoding(932))
             Dim kabuto1 As Date = Date.Now
@@ -204,8 +204,8 @@ Public Class Form2
     Private Sub Label1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
 
         Dim form8 As New Form8
-        count = 1
-        all = CInt(Label2.Text)
+        editing = 1
+        editNumber = CInt(Label2.Text)
         form8.Show()
         Me.Close()
 
@@ -302,8 +302,8 @@ Public Class Form2
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
 
         Dim form8 As New Form8
-        count = 1
-        all = CInt(Label2.Text)
+        editing = 1
+        editNumber = CInt(Label2.Text)
         form8.Show()
         Me.Close()
 

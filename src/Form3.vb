@@ -14,11 +14,11 @@ Public Class Form3
 
     Private Sub Form3_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
 
-        ' count and all are set before Show, as in the other two re-edit handlers.
+        ' editing and editNumber are set before Show, as in the other two re-edit handlers.
         Dim form8 As New Form8
         '再編集に渡す
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         form8.Show()
 
         Me.Close()
@@ -29,10 +29,10 @@ Public Class Form3
 
         ' Label2 holds the note's name, and every registry path and the text file path use it. It
         ' must be set before any registry write below.
-        If count = 1 Then
-            Label2.Text = all
+        If editing = 1 Then
+            Label2.Text = editNumber
         Else
-            Label2.Text = aika
+            Label2.Text = noteNumber
         End If
         ' The note text comes from Form1's first text box.
         Label1.Text = Form1.TextBox1.Text
@@ -134,7 +134,7 @@ Public Class Form3
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
             'ログに出力する
 
-            Dim file As String = loglog & "\log.txt"
+            Dim file As String = logFolder & "\log.txt"
 
             ' The log is appended in code page 932. Label1.Text is read here, while the form is
             ' still open.
@@ -179,8 +179,8 @@ Public Class Form3
 
         Dim form8 As New Form8
         '再編集に渡す
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         form8.Show()
 
         Me.Close()
@@ -278,8 +278,8 @@ Public Class Form3
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim form8 As New Form8
         '再編集に渡す
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         form8.Show()
         Me.Close()
 

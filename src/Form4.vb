@@ -15,11 +15,11 @@ Public Class Form4
     '付箋編集
     Private Sub Form4_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
 
-        ' count = 1 and all carry this note's id to the editor. The note closes right after the
-        ' editor opens.
+        ' editing = 1 and editNumber carry this note's id to the editor. The note closes right after
+        ' the editor opens.
         Dim frm As New Form8()
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         frm.Show()
         Me.Close()
 
@@ -31,13 +31,13 @@ Public Class Form4
         Dim FormName As String
 
 
-        ' count is 1 when coming back from editing, so the note keeps the id held in all;
-        ' otherwise it takes the id in aika. Label2 must be set before anything else, because the
-        ' registry key and the text file are both named after it.
-        If count = 1 Then
-            Label2.Text = all
+        ' editing is 1 when coming back from editing, so the note keeps the id held in editNumber;
+        ' otherwise it takes the id in noteNumber. Label2 must be set before anything else, because
+        ' the registry key and the text file are both named after it.
+        If editing = 1 Then
+            Label2.Text = editNumber
         Else
-            Label2.Text = aika
+            Label2.Text = noteNumber
         End If
 
         Label1.Text = Form1.TextBox1.Text
@@ -157,7 +157,7 @@ Public Class Form4
         System.IO.File.Delete(aikafile)
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim logPath As String = loglog + "\log.txt" 'ログのパスを定義
+            Dim logPath As String = logFolder + "\log.txt" 'ログのパスを定義
             ' The log is appended in code page 932 (Shift_JIS).
             Dim sw As New System.IO.StreamWriter(logPath, True, System.Text.Encoding.GetEncoding(932))  'ログファイルに書き込み
             Dim dt As DateTime = DateTime.Now  '現在の日時を取得
@@ -181,8 +181,8 @@ Public Class Form4
     Private Sub Label1_DoubleClick(sender As Object, e As EventArgs) Handles Label1.DoubleClick
 
         Dim frm As New Form8()
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         frm.Show()
         Me.Close()
 
@@ -309,8 +309,8 @@ Public Class Form4
     Private Sub 内容の変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 内容の変更ToolStripMenuItem.Click
 
         Dim frm As New Form8()
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         frm.Show()
         Me.Close()
 

@@ -22,10 +22,11 @@ Public Class Form5
 
     Private Sub Form5_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
         Dim form8 As Form8 = New Form8
-        ' count = 1 and all tell the next Load to take the note key from all instead of aika.
+        ' editing = 1 and editNumber tell the next Load to take the note key from editNumber instead
+        ' of noteNumber.
         ' Form8 is shown before this note closes.
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -33,10 +34,10 @@ Public Class Form5
     Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '位置の変更
-        If count = 1 Then
-            Label2.Text = all
+        If editing = 1 Then
+            Label2.Text = editNumber
         Else
-            Label2.Text = aika
+            Label2.Text = noteNumber
         End If
         'Form1で入力した内容
         Label1.Text = Form1.TextBox1.Text
@@ -145,7 +146,7 @@ Public Class Form5
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
             'ログとる
-            Dim logSavefilename As String = loglog & "\log.txt"
+            Dim logSavefilename As String = logFolder & "\log.txt"
             ' Code page 932 is Shift_JIS, and the True argument appends to the log instead of
             ' overwriting it.
             Dim objEncd As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
@@ -182,8 +183,8 @@ Public Class Form5
 
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         Dim form8 As Form8 = New Form8
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub
@@ -270,8 +271,8 @@ Public Class Form5
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim form8 As Form8 = New Form8
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         form8.Show()
         Me.Close()
     End Sub

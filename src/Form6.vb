@@ -13,8 +13,8 @@ Public Class Form6
                                                    ByVal e As System.EventArgs) Handles Me.DoubleClick
         '２度クリックすると内容が変更できる
         Dim f8 As New Form8()
-        count = 1
-        all = CInt(Label2.Text)
+        editing = 1
+        editNumber = CInt(Label2.Text)
         f8.Show()
         Me.Close()
     End Sub
@@ -26,10 +26,10 @@ Public Class Form6
     Private Sub Form6_Load(ByVal sender As System.Object, _
                                                    ByVal e As System.EventArgs) Handles MyBase.Load
         '付箋にデータを入力する
-        If count = 1 Then
-            Label2.Text = all
+        If editing = 1 Then
+            Label2.Text = editNumber
         Else
-            Label2.Text = aika
+            Label2.Text = noteNumber
         End If
         Label1.Text = Form1.TextBox1.Text
         '付箋の大きさ
@@ -135,7 +135,7 @@ Public Class Form6
         ' File.Delete does not throw when the file is already gone.
         System.IO.File.Delete(stPath)
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim filepath As String = loglog & "\log.txt"
+            Dim filepath As String = logFolder & "\log.txt"
             ' Appends to the log in code page 932, one closing time and the note text per entry.
             Dim writer As New System.IO.StreamWriter _
                                               (filepath, True, System.Text.Encoding.GetEncoding(932))
@@ -168,11 +168,12 @@ Public Class Form6
 
     Private Sub Label1_DoubleClick(ByVal sender As System.Object, _
                                             ByVal e As System.EventArgs) Handles Label1.DoubleClick
-        ' Same steps as the form double-click and the menu item. Setting count and all before
-        ' Close lets a note loaded afterwards keep this id. CInt throws if Label2 is not a number.
+        ' Same steps as the form double-click and the menu item. Setting editing and editNumber
+        ' before Close lets a note loaded afterwards keep this id. CInt throws if Label2 is not a
+        ' number.
         Dim f8 As New Form8()
-        count = 1
-        all = CInt(Label2.Text)
+        editing = 1
+        editNumber = CInt(Label2.Text)
         f8.Show()
         Me.Close()
     End Sub
@@ -284,8 +285,8 @@ Public Class Form6
                                                                             ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         '２度クリックすると内容が変更できる
         Dim f8 As New Form8()
-        count = 1
-        all = CInt(Label2.Text)
+        editing = 1
+        editNumber = CInt(Label2.Text)
         f8.Show()
         Me.Close()
     End Sub

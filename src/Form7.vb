@@ -13,9 +13,9 @@ Public Class Form7
 
     Private Sub Form7_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyClass.DoubleClick
         Dim C As New Form8
-        ' count = 1 makes the next Form7 Load take its key from all instead of aika.
-        count = 1
-        all = Label2.Text
+        ' editing = 1 makes the next Form7 Load take its key from editNumber instead of noteNumber.
+        editing = 1
+        editNumber = Label2.Text
         C.Show()
         Me.Close()
     End Sub
@@ -23,12 +23,12 @@ Public Class Form7
     '↓起動時
     Private Sub Form7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '↓Form8で代入されてくる時刻をラベルに挿入,↓Form1のテキストボックスの文をラベルに挿入
-        If count = 1 Then
+        If editing = 1 Then
             ' Label2 holds the note's key: the registry subkey and the text file name. It must be
             ' set before the first move, because LocationChanged writes under it.
-            Label2.Text = all
+            Label2.Text = editNumber
         Else
-            Label2.Text = aika
+            Label2.Text = noteNumber
         End If
         Label1.Text = Form1.TextBox1.Text
 
@@ -141,7 +141,7 @@ Public Class Form7
 
         '↓新たに加えた関数↓
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
-            Dim logwrite As String = loglog + "\" + "log.txt"
+            Dim logwrite As String = logFolder + "\" + "log.txt"
             ' Code page 932 is Shift-JIS. The second argument appends to the log.
             Dim sw As New StreamWriter(logwrite, True, System.Text.Encoding.GetEncoding(932))
 
@@ -176,8 +176,8 @@ Public Class Form7
     End Sub
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
         Dim C As New Form8
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         C.Show()
         Me.Close()
     End Sub
@@ -291,8 +291,8 @@ Public Class Form7
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
         Dim C As New Form8
-        count = 1
-        all = Label2.Text
+        editing = 1
+        editNumber = Label2.Text
         C.Show()
         Me.Close()
     End Sub

@@ -17,7 +17,7 @@ Public Class Form8
     End Sub
 
     Private Sub Form8_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        count = 0
+        editing = 0
     End Sub
     Private Sub Form8_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
 
@@ -56,7 +56,7 @@ Public Class Form8
         Dim Form7 As New Form7
 
 
-        dai = texts & "\" & all & ".txt"
+        dai = texts & "\" & editNumber & ".txt"
         '開く。
         TextFile = New System.IO.StreamReader(dai, System.Text.Encoding.GetEncoding(932))
         TextBox1.Text = TextFile.ReadToEnd
@@ -64,7 +64,7 @@ Public Class Form8
         ' log.
         Label1.Text = TextBox1.Text
         TextFile.Close()
-        Dim regkey2 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\dalrabex\" & all, _
+        Dim regkey2 As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\dalrabex\" & editNumber, _
             False)
         If regkey2 Is Nothing Then
 
@@ -128,7 +128,7 @@ Public Class Form8
         End If
 
         'ファイルに保存。
-        dai = texts & "\" & all & ".txt"
+        dai = texts & "\" & editNumber & ".txt"
         ' The old file goes only when the new text is saved, so closing without saving keeps it.
         IO.File.Delete(dai)
         Dim writer As New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(932))
@@ -141,7 +141,7 @@ Public Class Form8
             ' This local hides the field a.
             Dim a As String
             Dim dt As DateTime
-            a = loglog & "\log.txt"
+            a = logFolder & "\log.txt"
             Dim writer1 As New System.IO.StreamWriter(a, True, System.Text.Encoding.GetEncoding(932))
             dt = DateTime.Now
             writer1.Write(vbCrLf & "変更日")

@@ -7,9 +7,10 @@ Module Module1
     Public X, Y, formShape As Integer
     Public Const regPlace As String = "Software\dalrabex"
     ''' <summary>
-    ''' The note number, e.g. 3 gives texts\3.txt and the key Software\dalrabex\3.
+    ''' The number of the note being edited, e.g. 3 gives texts\3.txt and the key
+    ''' Software\dalrabex\3.
     ''' </summary>
-    Public all As Integer
+    Public editNumber As Integer
     Private Declare Function DwmIsCompositionEnabled Lib "dwmapi" (ByRef pfEnabled As Integer) As Integer
     Private Declare Function FreeLibrary Lib "kernel32" Alias "FreeLibrary" (ByVal hLibModule As Integer) As Integer
     Private Declare Function LoadLibraryA Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Integer
@@ -20,7 +21,7 @@ Module Module1
        ByVal lpProcName As String) As Integer
     Public Declare Function IsWindowVisible Lib "user32.dll" Alias _
      "IsWindowVisible" (ByVal hWnd As Integer) As Integer
-    Public aika As Integer = 100
+    Public noteNumber As Integer = 100
     Public Declare Function SetWindowPos Lib "user32" _
     (ByVal hWnd As Integer, _
      ByVal hWndInsertAfter As Integer, _
@@ -44,12 +45,12 @@ Module Module1
             CurrentUser.OpenSubKey("Software\dalrabex", False)
     Public fPath As String = regkey.GetValue("Path")
     Public texts As String = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\dalrabex\texts"
-    Public loglog As String = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\dalrabex"
+    Public logFolder As String = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\dalrabex"
     ''' <summary>
     ''' Path is joined without a separator, so it must end in one: "C:\app\" gives "C:\app\picture".
     ''' </summary>
     Public Pictures As String = fPath & "picture"
-    Public count As Integer = 0
+    Public editing As Integer = 0
 
 
     Public Function IsAeroEnabled() As Boolean

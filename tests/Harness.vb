@@ -57,9 +57,9 @@ Module Harness
         For Each name In key.GetValueNames().Where(Function(n) n <> "Path")
             key.DeleteValue(name)
         Next
-        If IO.Directory.Exists(loglog) Then IO.Directory.Delete(loglog, True)
-        aika = 100
-        count = 0
+        If IO.Directory.Exists(logFolder) Then IO.Directory.Delete(logFolder, True)
+        noteNumber = 100
+        editing = 0
     End Sub
 
     ''' <summary>Form1's default instance, the one that My.Application shows and the notes reach.</summary>

@@ -29,7 +29,7 @@ Public Class MainWindowTests
                 Assert.True(shown)
                 Assert.False(logging)
                 Assert.Equal("1", visible)
-                Assert.True(IO.File.Exists(loglog & "/log.txt"))
+                Assert.True(IO.File.Exists(logFolder & "/log.txt"))
                 Assert.True(IO.Directory.Exists(texts))
             End Sub)
     End Sub
@@ -145,7 +145,7 @@ Public Class MainWindowTests
     Public Sub ClearingTheLogAsksFirst()
         Run(Sub()
                 Main.Show()
-                Dim log = loglog & "\log.txt"
+                Dim log = logFolder & "\log.txt"
                 IO.File.WriteAllText(log, "ねこ", Sjis)
                 Answering(Sub() Main.ログのクリアToolStripMenuItem.PerformClick(), "No", "OK")
                 Assert.Equal("ねこ", IO.File.ReadAllText(log, Sjis))
@@ -158,14 +158,14 @@ Public Class MainWindowTests
     Public Sub SavingTheLogElsewhereCopiesItAndAsksBeforeOverwriting()
         Run(Sub()
                 Main.Show()
-                IO.File.WriteAllText(loglog & "\log.txt", "ねこ", Sjis)
-                Dim folder = IO.Path.Combine(loglog, "elsewhere")
+                IO.File.WriteAllText(logFolder & "\log.txt", "ねこ", Sjis)
+                Dim folder = IO.Path.Combine(logFolder, "elsewhere")
                 IO.Directory.CreateDirectory(folder)
                 Main.FolderBrowserDialog1.SelectedPath = folder
                 Answering(Sub() Main.ログを他の場所に保存ToolStripMenuItem.PerformClick(), "OK", "OK")
                 Assert.Equal("ねこ", IO.File.ReadAllText(folder & "/log.txt", Sjis))
 
-                IO.File.WriteAllText(loglog & "\log.txt", "新しいねこ", Sjis)
+                IO.File.WriteAllText(logFolder & "\log.txt", "新しいねこ", Sjis)
                 Answering(Sub() Main.ログを他の場所に保存ToolStripMenuItem.PerformClick(), "OK", "No", "OK")
                 Assert.Equal("ねこ", IO.File.ReadAllText(folder & "/log.txt", Sjis))
             End Sub)
