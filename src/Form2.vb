@@ -132,9 +132,8 @@ Public Class Form2
         IsAeroEnabled()
 
         If IsAeroEnabled Then
-            ' This places the window at the bottom of the z-order (1) and uses flags 19, which are
-            ' no-size (1), no-move (2) and no-activate (16).
-            SetWindowPos(Me.Handle, 1, 0, 0, 0, 0, 19)
+            ' This places the window at the bottom of the z-order, keeping its size, place and focus.
+            SetWindowPos(Me.Handle, HWND_BOTTOM, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
         Else
             Dim hWndMPC As IntPtr = FindWindow(Nothing, "Program Manager")
             Dim hWndWorker As IntPtr = FindWindow("WorkerW", Nothing)

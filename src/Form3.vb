@@ -100,8 +100,7 @@ Public Class Form3
         Me.ContextMenuStrip = ContextMenuStrip1
         IsAeroEnabled()
         If IsAeroEnabled() Then
-            SetWindowPos(Me.Handle, 1, 0, 0, 0, _
-            0, 19)
+            SetWindowPos(Me.Handle, HWND_BOTTOM, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
         Else
             ' When the desktop window is visible the form goes under WorkerW, otherwise under
             ' Program Manager, so it sits with the desktop and not above other windows.

@@ -116,7 +116,7 @@ Public Class Form4
         'デスクトップの上に表示
         IsAeroEnabled()
         If IsAeroEnabled() = True Then
-            SetWindowPos(CInt(Me.Handle), 1, 0, 0, 0, 0, 19)
+            SetWindowPos(Me.Handle, HWND_BOTTOM, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
         Else
             Dim fp As IntPtr
             Dim wp As IntPtr

@@ -110,10 +110,9 @@ Public Class Form5
 
         IsAeroEnabled()
         If IsAeroEnabled() Then
-            ' On Aero desktops the note only drops to the bottom of the z-order: 1 is HWND_BOTTOM,
-            ' and flags 19 (NOSIZE 1 + NOMOVE 2 + NOACTIVATE 16) keep its size, position and focus
-            ' unchanged.
-            SetWindowPos(CInt(Me.Handle), 1, 0, 0, 0, 0, 19)
+            ' On Aero desktops the note only drops to the bottom of the z-order; its size, position
+            ' and focus stay unchanged.
+            SetWindowPos(Me.Handle, HWND_BOTTOM, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
         Else
             '指定窓を含むデスクトップ外の最上位親ウィンドウの取得 
             Dim hDesktop As IntPtr = FindWindow(Nothing, "Program Manager")

@@ -105,9 +105,8 @@ Public Class Form7
 
         IsAeroEnabled()
         If IsAeroEnabled() = True Then
-            ' In Win32 terms 1 is HWND_BOTTOM and 19 is SWP_NOSIZE, SWP_NOMOVE and SWP_NOACTIVATE,
-            ' so only the z-order changes and the note goes behind other windows.
-            SetWindowPos(Me.Handle, 1, 0, 0, 0, 0, 19)
+            ' Only the z-order changes and the note goes behind other windows.
+            SetWindowPos(Me.Handle, HWND_BOTTOM, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
         Else
             Dim hWin As IntPtr
             Dim hParent As IntPtr
