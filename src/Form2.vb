@@ -122,11 +122,9 @@ Public Class Form2
 
         Me.ContextMenuStrip = ContextMenuStrip1
 
-        Dim FormName As String
         ' The value "2" is stored under FormName to record that this note uses this form.
-        FormName = 2
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" + Label2.Text)
-        reg.SetValue("FormName", FormName)
+        reg.SetValue("FormName", "2")
         reg.Close()
 
         IsAeroEnabled()

@@ -116,9 +116,8 @@ Public Class Form3
         End If
 
         ' The string "3" stored as FormName marks this key as belonging to this form.
-        Dim home As String = 3
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
-        reg.SetValue("FormName", home)
+        reg.SetValue("FormName", "3")
         reg.Close()
     End Sub
 

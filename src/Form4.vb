@@ -28,9 +28,6 @@ Public Class Form4
     '付箋ロード
     Private Sub Form4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim FormName As String
-
-
         ' editing is 1 when coming back from editing, so the note keeps the id held in editNumber;
         ' otherwise it takes the id in noteNumber. Label2 must be set before anything else, because
         ' the registry key and the text file are both named after it.
@@ -133,15 +130,12 @@ Public Class Form4
             End If
         End If
 
-        ' The integer is stored as the string "4".
-        FormName = 4
-
         ' The key is opened again here so FormName is written even when the size value matched no
         ' branch.
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\dalrabex\" &
                                          Label2.Text)
 
-        reg.SetValue("FormName", FormName)
+        reg.SetValue("FormName", "4")
         reg.Close()
 
     End Sub

@@ -128,11 +128,9 @@ Public Class Form5
             End If
         End If
 
-        Dim ff As String
         ' "5" records in FormName which note form this key belongs to.
-        ff = 5
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
-        reg.SetValue("FormName", ff)
+        reg.SetValue("FormName", "5")
         reg.Close()
 
     End Sub

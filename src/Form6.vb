@@ -120,11 +120,9 @@ Public Class Form6
                 SetParent(MyBase.Handle, hWorkerW)
             End If
         End If
-        Dim name As String
         ' Stores 6 as FormName under this note's key.
-        name = 6
         reg = Registry.CurrentUser.CreateSubKey("Software\dalrabex\" & Label2.Text)
-        reg.SetValue("FormName", CStr(name))
+        reg.SetValue("FormName", "6")
         reg.Close()
     End Sub
 

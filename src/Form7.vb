@@ -122,12 +122,10 @@ Public Class Form7
             End If
         End If
 
-        Dim namae As String
-        namae = CStr(7)
         'ここでやるべきことはRegistryに現在このFormはForm7であると記録する。
         reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & "dalrabex\" & Label2.Text)
         ' "7" records that this note is shown by Form7.
-        reg.SetValue("FormName", namae)
+        reg.SetValue("FormName", "7")
         reg.Close()
 
     End Sub
