@@ -43,7 +43,7 @@ Public Class Form1
         Dim form5 As New Form5
         Dim form6 As New Form6
         Dim form7 As New Form7
-        Dim registryName As String
+        Dim fileName As String
 
 
         ' noteNumber goes up before the file name is built, so each pinned note gets the next
@@ -67,11 +67,11 @@ Public Class Form1
             form7.Show()
         End If
         'ファイルパスを設定する
-        registryName = texts & "\" & noteNumber & ".txt"
+        fileName = texts & "\" & noteNumber & ".txt"
 
         '書き込むファイルが既に存在している場合は、上書きする
         'ファイルが存在しない場合は、ファイルを新規作成する
-        Dim sw As New System.IO.StreamWriter(registryName, False, System.Text.Encoding.GetEncoding(932))
+        Dim sw As New System.IO.StreamWriter(fileName, False, System.Text.Encoding.GetEncoding(932))
 
         sw.Write(TextBox1.Text)
 
@@ -176,10 +176,10 @@ Public Class Form1
         Dim softKey As Microsoft.Win32.RegistryKey
         Dim processName As String
         Dim bmp As System.Drawing.Bitmap
-        Dim isaveKey As Microsoft.Win32.RegistryKey
+        Dim runKey As Microsoft.Win32.RegistryKey
         Dim col As Color
-        Dim registryName As String
-        Dim keyname() As String
+        Dim fileName As String
+        Dim subKeyNames() As String
 
         '多重起動しないようにチェック
         softKey = Registry.CurrentUser.CreateSubKey("Software\dalrabex", RegistryKeyPermissionCheck.Default)
@@ -190,12 +190,12 @@ Public Class Form1
         ' program again acts as "show the note window".
         If System.Diagnostics.Process.GetProcessesByName(processName).Length > 1 Then
             '0が起動前
-            softKey.SetValue("Visible", CStr("0"))
+            softKey.SetValue("Visible", "0")
             NotifyIcon1.Dispose()
             End  'End命令で終了する
         Else
             '1が起動中
-            softKey.SetValue("Visible", CStr("1"))
+            softKey.SetValue("Visible", "1")
         End If
         ' 500 ms is the delay between a second launch and the first window reappearing.
         Timer1.Interval = 500
@@ -228,13 +228,10 @@ Public Class Form1
 
         If shutdownWay = 1 Then
             'よーい5秒前なら
-            fPath = System.Reflection.Assembly.GetExecutingAssembly.Location
-            ' Only the last assignments count. fPath ends as the application folder with a
-            ' trailing "\".
+            ' fPath becomes the application folder with a trailing "\".
             fPath = My.Application.Info.DirectoryPath
             fPath = fPath & "\"
             Label2.Text = fPath
-            fPath = Label2.Text
 
             ' The top-left pixel's colour becomes the transparency key, so every pixel of that
             ' colour in form1.bmp is cut out of the borderless window. BackColor uses the same
@@ -248,17 +245,17 @@ Public Class Form1
 
             ' The Run entry makes Windows start the program at logon. It is rewritten on every
             ' start, so it follows the exe if it moves.
-            isaveKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+            runKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
             regStart = fPath & "dalrabex.exe"
             'キーを設定
-            isaveKey.SetValue("dalrabex", regStart)
+            runKey.SetValue("dalrabex", regStart)
 
             'サブキー名の配列を取得
-            keyname = regkey.GetSubKeyNames()
+            subKeyNames = regkey.GetSubKeyNames()
 
             '取得でいたサブキーをListBox2に配列格納
-            For Each klname As String In keyname
-                ListBox2.Items.Add(klname)
+            For Each keyName As String In subKeyNames
+                ListBox2.Items.Add(keyName)
             Next
 
             'リストボックスの中に入った文字列を書き出す
@@ -277,7 +274,7 @@ Public Class Form1
                 Dim form5 As Form5
                 Dim form6 As Form6
                 Dim form7 As Form7
-                Dim jPath As String
+                Dim notePath As String
                 Dim sr As System.IO.StreamReader
                 Dim subKeyName As String
                 Dim registryKey As Microsoft.Win32.RegistryKey
@@ -298,17 +295,17 @@ Public Class Form1
                     'テキストデータを書き込む
                     'textから削除してから書き込む
 
-                    jPath = ListBox1.Items(i)
+                    notePath = ListBox1.Items(i)
 
                     'ファイルが存在あるか確認
-                    If Not System.IO.File.Exists(jPath) Then
+                    If Not System.IO.File.Exists(notePath) Then
                         ' Exit Sub leaves Form1_Load. Notes after this one in the list are not
                         ' restored and the rest of Load does not run.
                         Exit Sub
                     End If
 
                     '既に存在しているファイルは削除
-                    sr = New System.IO.StreamReader(jPath, System.Text.Encoding.GetEncoding(932))
+                    sr = New System.IO.StreamReader(notePath, System.Text.Encoding.GetEncoding(932))
 
                     ' TextBox1 holds the note text between the read and the rewrite, both in code
                     ' page 932.
@@ -345,7 +342,7 @@ Public Class Form1
 
                     ' The old file is deleted before the new one is written. When the old and new
                     ' names match (101.txt at i = 0), the order keeps the rewritten file.
-                    System.IO.File.Delete(jPath)
+                    System.IO.File.Delete(notePath)
 
                     ' The values are stored as strings and pass through the hidden TextBoxes. CInt
                     ' turns a missing value into 0.
@@ -391,12 +388,12 @@ Public Class Form1
 
 
                     '書き込むファイルのパスをセット
-                    registryName = texts & "\" & noteNumber & ".txt"
+                    fileName = texts & "\" & noteNumber & ".txt"
 
                     '書き込むファイルが既に存在している場合は、上書き
                     'する。ファイルが存在しない場合は、ファイルを新規
                     '作成する
-                    Dim sw2 As New System.IO.StreamWriter(registryName, _
+                    Dim sw2 As New System.IO.StreamWriter(fileName, _
                         False, System.Text.Encoding.GetEncoding(932))
 
                     sw2.Write(TextBox1.Text)
@@ -435,7 +432,6 @@ Public Class Form1
             Me.WindowState = FormWindowState.Minimized
         Else
             'よーい52秒始まる
-            fPath = System.Reflection.Assembly.GetExecutingAssembly.Location
             fPath = My.Application.Info.DirectoryPath
             fPath = fPath & "\"
             Label2.Text = fPath
@@ -450,17 +446,17 @@ Public Class Form1
             ' On a normal start the main window is shown before the notes are restored.
             Me.Show()
 
-            isaveKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+            runKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
             regStart = fPath & "dalrabex.exe"
             'キーを設定
-            isaveKey.SetValue("dalrabex", regStart)
+            runKey.SetValue("dalrabex", regStart)
 
             'サブキー名の配列を取得
-            keyname = regkey.GetSubKeyNames()
+            subKeyNames = regkey.GetSubKeyNames()
 
             '取得でいたサブキーをListBox2に配列格納
-            For Each klname As String In keyname
-                ListBox2.Items.Add(klname)
+            For Each keyName As String In subKeyNames
+                ListBox2.Items.Add(keyName)
             Next
 
             'リストボックスの中に入った文字列を書き出す
@@ -477,7 +473,7 @@ Public Class Form1
                 Dim form5 As Form5
                 Dim form6 As Form6
                 Dim form7 As Form7
-                Dim jPath As String
+                Dim notePath As String
                 Dim sr As System.IO.StreamReader
                 Dim subKeyName As String
                 Dim registryKey As Microsoft.Win32.RegistryKey
@@ -495,15 +491,15 @@ Public Class Form1
                     form6 = New Form6
                     form7 = New Form7
 
-                    jPath = ListBox1.Items(i)
+                    notePath = ListBox1.Items(i)
 
                     'ファイルが存在あるか確認
-                    If Not System.IO.File.Exists(jPath) Then
+                    If Not System.IO.File.Exists(notePath) Then
                         Exit Sub
                     End If
 
                     '既に存在しているファイルは削除
-                    sr = New System.IO.StreamReader(jPath, System.Text.Encoding.GetEncoding(932))
+                    sr = New System.IO.StreamReader(notePath, System.Text.Encoding.GetEncoding(932))
 
                     TextBox1.Text = sr.ReadToEnd()
                     sr.Close()
@@ -531,7 +527,7 @@ Public Class Form1
                         Continue For
                     End If
 
-                    System.IO.File.Delete(jPath)
+                    System.IO.File.Delete(notePath)
 
                     TextBox2.Text = CInt(registryKey.GetValue("LocationX"))
                     TextBox3.Text = CInt(registryKey.GetValue("LocationY"))
@@ -570,12 +566,12 @@ Public Class Form1
 
 
                     '書き込むファイルのパスをセット
-                    registryName = texts & "\" & noteNumber & ".txt"
+                    fileName = texts & "\" & noteNumber & ".txt"
 
                     '書き込むファイルが既に存在している場合は、上書き
                     'する。ファイルが存在しない場合は、ファイルを新規
                     '作成する
-                    Dim sw2 As New System.IO.StreamWriter(registryName, _
+                    Dim sw2 As New System.IO.StreamWriter(fileName, _
                         False, System.Text.Encoding.GetEncoding(932))
 
                     sw2.Write(TextBox1.Text)
@@ -748,7 +744,7 @@ Public Class Form1
             WindowState = FormWindowState.Normal
             ShowInTaskbar = True
             ' Put back to "1" so each request restores the window only once.
-            softKey.SetValue("Visible", CStr("1"))
+            softKey.SetValue("Visible", "1")
         Else
 
         End If
@@ -783,12 +779,12 @@ Public Class Form1
         If ログをとるToolStripMenuItem.Checked = True Then
             ログをとるToolStripMenuItem.Checked = False
             ' Stored as the string "0" or "1" and read back as Integer in Load.
-            softKey.SetValue("log", CStr("0"))
+            softKey.SetValue("log", "0")
         ElseIf ログをとるToolStripMenuItem.Checked = False Then
             ログをとるToolStripMenuItem.Checked = True
-            softKey.SetValue("log", CStr("1"))
+            softKey.SetValue("log", "1")
         Else
-            softKey.SetValue("log", CStr("1"))
+            softKey.SetValue("log", "1")
         End If
     End Sub
 
