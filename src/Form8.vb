@@ -3,11 +3,11 @@
 ''' the note's shape form.
 ''' </summary>
 Public Class Form8
-    Private a As String
-    Private b As String
-    Private c As String
-    Private d As String
-    Private dai As String
+    Private locationX As String
+    Private locationY As String
+    Private formName As String
+    Private sizeName As String
+    Private fileName As String
     Private newmemo As Boolean
     Private mousePoint As System.Drawing.Point
 
@@ -48,17 +48,9 @@ Public Class Form8
         Form1.ShowInTaskbar = False
         Form1.WindowState = FormWindowState.Minimized
 
-        Dim Form2 As New Form2
-        Dim Form3 As New Form3
-        Dim Form4 As New Form4
-        Dim Form5 As New Form5
-        Dim Form6 As New Form6
-        Dim Form7 As New Form7
-
-
-        dai = texts & "\" & editNumber & ".txt"
+        fileName = texts & "\" & editNumber & ".txt"
         '開く。
-        TextFile = New System.IO.StreamReader(dai, System.Text.Encoding.GetEncoding(932))
+        TextFile = New System.IO.StreamReader(fileName, System.Text.Encoding.GetEncoding(932))
         TextBox1.Text = TextFile.ReadToEnd
         ' Label1 keeps the original text, used to detect edits and as the "before" part of the
         ' log.
@@ -75,10 +67,10 @@ Public Class Form8
             TextBox3.Text = CStr(CInt(regkey2.GetValue("LocationY")))
             TextBox4.Text = CStr(CInt(regkey2.GetValue("FormName")))
             TextBox5.Text = CStr(CInt(regkey2.GetValue("size")))
-            a = TextBox2.Text
-            b = TextBox3.Text
-            c = TextBox4.Text
-            d = TextBox5.Text
+            locationX = TextBox2.Text
+            locationY = TextBox3.Text
+            formName = TextBox4.Text
+            sizeName = TextBox5.Text
             ' Form1's boxes get the same values; Button1_Click clears them after the shape form is
             ' shown.
             Form1.TextBox2.Text = CStr(CInt(regkey2.GetValue("LocationX")))
@@ -107,42 +99,41 @@ Public Class Form8
         End If
 
         ' Only 2 to 7 reopen a shape form; any other value shows none.
-        If c = 2 Then
+        If formName = 2 Then
             Form2.Show()
 
-        ElseIf c = 3 Then
+        ElseIf formName = 3 Then
             Form3.Show()
 
-        ElseIf c = 4 Then
+        ElseIf formName = 4 Then
             Form4.Show()
 
-        ElseIf c = 5 Then
+        ElseIf formName = 5 Then
             Form5.Show()
 
-        ElseIf c = 6 Then
+        ElseIf formName = 6 Then
             Form6.Show()
 
-        ElseIf c = 7 Then
+        ElseIf formName = 7 Then
             Form7.Show()
 
         End If
 
         'ファイルに保存。
-        dai = texts & "\" & editNumber & ".txt"
+        fileName = texts & "\" & editNumber & ".txt"
         ' The old file goes only when the new text is saved, so closing without saving keeps it.
-        IO.File.Delete(dai)
-        Dim writer As New System.IO.StreamWriter(dai, False, System.Text.Encoding.GetEncoding(932))
+        IO.File.Delete(fileName)
+        Dim writer As New System.IO.StreamWriter(fileName, False, System.Text.Encoding.GetEncoding(932))
         writer.Write(TextBox1.Text)
         writer.Close()
         ' A log entry is written only when logging is checked and the text changed.
         If Form1.ログをとるToolStripMenuItem.Checked = True And newmemo = True Then
 
 
-            ' This local hides the field a.
-            Dim a As String
+            Dim logName As String
             Dim dt As DateTime
-            a = logFolder & "\log.txt"
-            Dim writer1 As New System.IO.StreamWriter(a, True, System.Text.Encoding.GetEncoding(932))
+            logName = logFolder & "\log.txt"
+            Dim writer1 As New System.IO.StreamWriter(logName, True, System.Text.Encoding.GetEncoding(932))
             dt = DateTime.Now
             writer1.Write(vbCrLf & "変更日")
             writer1.Write(dt.ToString & vbCrLf)
