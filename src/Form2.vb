@@ -157,9 +157,9 @@ Public Class Form2
             Dim path_log As String = logFolder & "\log.txt"
             ' The log is appended to, never overwritten, and written in code page 932.
             Dim sw As New System.IO.StreamWriter(path_log, True, System.Text.Encoding.GetEncoding(932))
-            Dim kabuto1 As Date = Date.Now
+            Dim endDate As Date = Date.Now
             sw.Write(vbCrLf & "終了日")
-            sw.Write(kabuto1.ToString & vbCrLf)
+            sw.Write(endDate.ToString & vbCrLf)
             'Label1.Textはメッセージ内容
             sw.Write(Label1.Text + vbCrLf)
             sw.Close()

@@ -115,18 +115,18 @@ Public Class Form4
         If IsAeroEnabled() = True Then
             SetWindowPos(Me.Handle, HWND_BOTTOM, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
         Else
-            Dim fp As IntPtr
-            Dim wp As IntPtr
+            Dim hProgMan As IntPtr
+            Dim hWorkerW As IntPtr
             ' Without Aero the note is made a child of a desktop window: WorkerW when it is
             ' visible, otherwise Program Manager.
-            fp = FindWindow(Nothing, "Program Manager")
-            wp = FindWindow("WorkerW", Nothing)
+            hProgMan = FindWindow(Nothing, "Program Manager")
+            hWorkerW = FindWindow("WorkerW", Nothing)
 
-            If IsWindowVisible(CInt(wp)) = 0 Then
+            If IsWindowVisible(CInt(hWorkerW)) = 0 Then
                 'デスクトップの上に表示
-                SetParent(Me.Handle, fp)
+                SetParent(Me.Handle, hProgMan)
             Else
-                SetParent(Me.Handle, wp)
+                SetParent(Me.Handle, hWorkerW)
             End If
         End If
 
@@ -142,13 +142,13 @@ Public Class Form4
 
     '付箋削除
     Private Sub この付箋を閉じるToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles この付箋を閉じるToolStripMenuItem.Click
-        Dim aikafile As String
+        Dim noteFile As String
 
         ' The note text lives in texts\<id>.txt. File.Delete does nothing if the file is already
         ' gone.
-        aikafile = texts + "\" + Label2.Text + ".txt"
+        noteFile = texts + "\" + Label2.Text + ".txt"
 
-        System.IO.File.Delete(aikafile)
+        System.IO.File.Delete(noteFile)
 
         If Form1.ログをとるToolStripMenuItem.Checked = True Then
             Dim logPath As String = logFolder + "\log.txt" 'ログのパスを定義

@@ -12,11 +12,11 @@ Public Class Form7
     Dim reg As Microsoft.Win32.RegistryKey
 
     Private Sub Form7_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyClass.DoubleClick
-        Dim C As New Form8
+        Dim form8 As New Form8
         ' editing = 1 makes the next Form7 Load take its key from editNumber instead of noteNumber.
         editing = 1
         editNumber = Label2.Text
-        C.Show()
+        form8.Show()
         Me.Close()
     End Sub
 
@@ -172,10 +172,10 @@ Public Class Form7
         reg.Close()
     End Sub
     Private Sub Label1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.DoubleClick
-        Dim C As New Form8
+        Dim form8 As New Form8
         editing = 1
         editNumber = Label2.Text
-        C.Show()
+        form8.Show()
         Me.Close()
     End Sub
 
@@ -287,10 +287,10 @@ Public Class Form7
     End Sub
 
     Private Sub 内容の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 内容の変更ToolStripMenuItem.Click
-        Dim C As New Form8
+        Dim form8 As New Form8
         editing = 1
         editNumber = Label2.Text
-        C.Show()
+        form8.Show()
         Me.Close()
     End Sub
 End Class
