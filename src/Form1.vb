@@ -733,14 +733,14 @@ Public Class Form1
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim softKey As Microsoft.Win32.RegistryKey
-        Dim visibled As Integer
+        Dim visibleValue As Integer
         softKey = Registry.CurrentUser.CreateSubKey("Software\dalrabex", RegistryKeyPermissionCheck.Default)
 
         ' The stored string converts to Integer. A missing value also gives 0, so it too makes the
         ' window reappear.
-        visibled = softKey.GetValue("Visible")
+        visibleValue = softKey.GetValue("Visible")
 
-        If visibled = 0 Then
+        If visibleValue = 0 Then
             WindowState = FormWindowState.Normal
             ShowInTaskbar = True
             ' Put back to "1" so each request restores the window only once.
@@ -800,9 +800,9 @@ Public Class Form1
 
     Private Sub ログのクリアToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ログのクリアToolStripMenuItem.Click
         ' Clearing rewrites log.txt as an empty file only after the user confirms.
-        Dim Ry As DialogResult = MessageBox.Show("本当にログをクリアしますか？", "dalrabex", _
+        Dim result As DialogResult = MessageBox.Show("本当にログをクリアしますか？", "dalrabex", _
                                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If Ry = Windows.Forms.DialogResult.Yes Then
+        If result = Windows.Forms.DialogResult.Yes Then
             Dim logName As String
             logName = logFolder & "\" & "log.txt"
             'メモ帳にテキストを記録する---------
@@ -823,9 +823,9 @@ Public Class Form1
             ' The prompt appears only when log.txt already exists there. Both branches copy with
             ' overwrite on.
             If File.Exists(FolderBrowserDialog1.SelectedPath + "\" + "log.txt") Then
-                Dim Ry As DialogResult = MessageBox.Show("同名のファイルが存在します。上書きしますか？", "dalrabex", _
+                Dim result As DialogResult = MessageBox.Show("同名のファイルが存在します。上書きしますか？", "dalrabex", _
                                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                If Ry = Windows.Forms.DialogResult.Yes Then
+                If result = Windows.Forms.DialogResult.Yes Then
                     File.Copy(logFolder & "\" & "log.txt", FolderBrowserDialog1.SelectedPath + "\" + "log.txt", True)
                     MsgBox("保存しました。")
                 Else

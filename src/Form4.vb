@@ -42,13 +42,13 @@ Public Class Form4
 
         'レジストリ作成
         If Form1.TextBox5.Text = "" Or Form1.TextBox5.Text = "2" Then
-            Dim bmq As New Bitmap(Pictures + "\form4-2.bmp")
+            Dim bmp As New Bitmap(Pictures + "\form4-2.bmp")
             ' The top-left pixel must be read before MakeTransparent. It becomes both BackColor
             ' and TransparencyKey, so every area of that color shows the desktop through.
-            Dim ck As Color = bmq.GetPixel(0, 0)
-            bmq.MakeTransparent(ck)
+            Dim ck As Color = bmp.GetPixel(0, 0)
+            bmp.MakeTransparent(ck)
             Me.Size = New Size(178, 300)
-            Me.BackgroundImage = bmq
+            Me.BackgroundImage = bmp
             Label1.Size = New Size(89, 97)
             Label1.Location = New Point(34, 132)
             Me.BackColor = ck
@@ -63,11 +63,11 @@ Public Class Form4
             reg.Close()
 
         ElseIf Form1.TextBox5.Text = "1" Then
-            Dim bmq As New Bitmap(Pictures + "\form4-1.bmp")
-            Dim ck As Color = bmq.GetPixel(0, 0)
-            bmq.MakeTransparent(ck)
+            Dim bmp As New Bitmap(Pictures + "\form4-1.bmp")
+            Dim ck As Color = bmp.GetPixel(0, 0)
+            bmp.MakeTransparent(ck)
             Me.Size = New Size(137, 233)
-            Me.BackgroundImage = bmq
+            Me.BackgroundImage = bmp
             Label1.Size = New Size(68, 77)
             Label1.Location = New Point(27, 102)
             Me.BackColor = ck
@@ -81,11 +81,11 @@ Public Class Form4
             reg.Close()
 
         ElseIf Form1.TextBox5.Text = "3" Then
-            Dim bmq As New Bitmap(Pictures + "\form4-3.bmp")
-            Dim ck As Color = bmq.GetPixel(0, 0)
-            bmq.MakeTransparent(ck)
+            Dim bmp As New Bitmap(Pictures + "\form4-3.bmp")
+            Dim ck As Color = bmp.GetPixel(0, 0)
+            bmp.MakeTransparent(ck)
             Me.Size = New Size(209, 355)
-            Me.BackgroundImage = bmq
+            Me.BackgroundImage = bmp
             Label1.Size = New Size(108, 119)
             Label1.Location = New Point(37, 148)
             Me.BackColor = ck
@@ -222,12 +222,12 @@ Public Class Form4
     Private Sub 大ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 大ToolStripMenuItem.Click
         ' The size codes must match Form4_Load: "1" small, "2" medium, "3" large. Each has its own
         ' image, form size and label box.
-        Dim bmq As New Bitmap(Pictures + "\form4-3.bmp")
-        Dim ck As Color = bmq.GetPixel(0, 0)
-        bmq.MakeTransparent(ck)
+        Dim bmp As New Bitmap(Pictures + "\form4-3.bmp")
+        Dim ck As Color = bmp.GetPixel(0, 0)
+        bmp.MakeTransparent(ck)
         Me.Size = New Size(209, 355)
         Me.BackgroundImage.Dispose()
-        Me.BackgroundImage = bmq
+        Me.BackgroundImage = bmp
         Label1.Size = New Size(108, 119)
         Label1.Location = New Point(37, 148)
         Me.BackColor = ck
@@ -241,12 +241,12 @@ Public Class Form4
 
     '付箋中
     Private Sub 中ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 中ToolStripMenuItem.Click
-        Dim bmq As New Bitmap(Pictures + "\form4-2.bmp")
-        Dim ck As Color = bmq.GetPixel(0, 0)
-        bmq.MakeTransparent(ck)
+        Dim bmp As New Bitmap(Pictures + "\form4-2.bmp")
+        Dim ck As Color = bmp.GetPixel(0, 0)
+        bmp.MakeTransparent(ck)
         Me.Size = New Size(178, 300)
         Me.BackgroundImage.Dispose()
-        Me.BackgroundImage = bmq
+        Me.BackgroundImage = bmp
         Label1.Size = New Size(89, 97)
         Label1.Location = New Point(34, 132)
         Me.BackColor = ck
@@ -261,12 +261,12 @@ Public Class Form4
 
     '付箋小
     Private Sub 小ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 小ToolStripMenuItem.Click
-        Dim bmq As New Bitmap(Pictures + "\form4-1.bmp")
-        Dim ck As Color = bmq.GetPixel(0, 0)
-        bmq.MakeTransparent(ck)
+        Dim bmp As New Bitmap(Pictures + "\form4-1.bmp")
+        Dim ck As Color = bmp.GetPixel(0, 0)
+        bmp.MakeTransparent(ck)
         Me.Size = New Size(137, 233)
         Me.BackgroundImage.Dispose()
-        Me.BackgroundImage = bmq
+        Me.BackgroundImage = bmp
         Label1.Size = New Size(68, 77)
         Label1.Location = New Point(27, 102)
         Me.BackColor = ck
